@@ -1,0 +1,57 @@
+Partial Class MainWindow
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tboxAdiRpm As TextBox
+    Friend WithEvents tboxAdiTorque As TextBox
+    Friend WithEvents tcAdiControl As TabControl
+    Friend WithEvents TabPageAdiManual As TabPage
+    Friend WithEvents TabPageAdiSequence As TabPage
+    Friend WithEvents lblAdiInfo As Label
+    Friend WithEvents btnAdiStart As Button
+    Friend WithEvents DgvAdi As DataGridView
+    Friend WithEvents MenuTraceDelete As ToolStripMenuItem
+    Friend WithEvents tBoxAdiValue4 As TextBox
+    Friend WithEvents Label84 As Label
+    Friend WithEvents tbAdiValue4 As TrackBar
+    Friend WithEvents tBoxAdiValue3 As TextBox
+    Friend WithEvents Label89 As Label
+    Friend WithEvents tbAdiValue3 As TrackBar
+    Friend WithEvents tBoxAdiValue2 As TextBox
+    Friend WithEvents Label59 As Label
+    Friend WithEvents tbAdiValue2 As TrackBar
+    Friend WithEvents tBoxAdiValue1 As TextBox
+    Friend WithEvents Label45 As Label
+    Friend WithEvents tbAdiValue1 As TrackBar
+    Friend WithEvents Label93 As Label
+    Friend WithEvents Label92 As Label
+    Friend WithEvents Label91 As Label
+    Friend WithEvents Label90 As Label
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents LoadToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents LizenzinformationToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MD_EntnahmeWH2 As Label
+    Friend WithEvents MD_Motorlaufzeit2 As Label
+    Friend WithEvents MD_HoeheA3_2 As Label
+    Friend WithEvents MD_HoeheA1_2 As Label
+    Friend WithEvents MD_Betriebsminuten2 As Label
+    Friend WithEvents MD_EntnahmeAH2 As Label
+    Friend WithEvents MD_BmsStatuswort2 As Label
+    Friend WithEvents TabPageSerialMonitor As TabPage
+    Friend WithEvents tbSerialOutput As TextBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents tbSendCommand As TextBox
+    Friend WithEvents btnSend As Button
+    Friend WithEvents btnLoadXls As Button
+    Friend WithEvents cbPi300ParameterSet As ComboBox
+    Friend WithEvents btnExecute As Button
+    Friend WithEvents btnQuit As Button
+    Friend WithEvents btnExit As Button
+    Friend WithEvents pbSerialSend As ProgressBar
+    Friend WithEvents btnMenu As Button
+    Friend WithEvents NumericUpDown1 As NumericUpDown
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents btnReboot As Button
+    Friend WithEvents btnConDiscon As Button
+    Friend WithEvents btnSave As Button
+End Class

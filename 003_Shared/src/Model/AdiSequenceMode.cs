@@ -1,0 +1,13 @@
+namespace Shared.Model
+{
+    /// <summary>
+    /// Sets whether a measurement runs once, in cycles or continuously.
+    /// </summary>
+    public enum AdiSequenceMode
+    {
+        SingleMode,
+        CycleMode,
+        ContinuousMode
+    }
+
+}

@@ -1,0 +1,286 @@
+namespace SerialMonitor
+{
+  using Shared;
+  using System;
+  using System.IO.Ports;
+  using System.Linq;
+  using System.Text;
+  using System.Timers;
+
+  /// <summary>
+  /// Class for Communication between Brutus and MonitorSM
+  /// </summary>
+  public class SerialMonitorCom : ISerialSend
+  {
+    private Shared.Model.ComSettings comSetting;
+    public Shared.Model.ComSettings ComSetting
+    {
+      get { return comSetting; }
+      set { comSetting = value; }
+    }
+
+    private SerialPort myComPort;
+    private Action<string, bool> recievedString;
+    private Action<string> showError;
+    private Timer timeoutComTimer;
+    private Timer recievedEndTimer;
+    private StringBuilder recievedTextString;
+
+    private bool sendWithClearScreen;
+
+    private bool comActive;
+    public bool ComActive
+    {
+      get { return comActive; }
+      set { comActive = value; }
+    }
+
+    private string recievedText = "";
+
+    public double TimeOutRecievedText { get; set; } = 250;
+
+    /// <summary>
+    /// Constructor of SerialMonitorCom
+    /// only used in the additional method
+    /// </summary>
+    /// <param name="ShowError"> delegate, send back errors that are not visible in the Terminal</param>
+    /// <param name="RecievedString">delegate, send back the recieved Text from MonitorSM</param>
+    public SerialMonitorCom(Action<string> ShowError, Action<string, bool> RecievedString)
+    {
+      recievedString = RecievedString;
+      showError = ShowError;
+      timeoutComTimer = new Timer();
+      // This timer starts disabled and nothing shown here enables it, so the timeout error fires
+      // only if it is started elsewhere.
+      timeoutComTimer.Interval = 5000;
+      timeoutComTimer.Enabled = false;
+      timeoutComTimer.Elapsed += TimeoutComTimer_Elapsed;
+
+      recievedEndTimer = new Timer();
+      // The interval is copied when the timer is created, so a later change to TimeOutRecievedText
+      // takes effect only when a handler sets the interval again.
+      recievedEndTimer.Interval = TimeOutRecievedText;
+      recievedEndTimer.Enabled = false;
+      recievedEndTimer.Elapsed += RecievedEnd_Elapsed;
+
+      recievedTextString = new StringBuilder();
+    }
+
+    /// <summary>
+    /// open the configured Com-Port
+    /// </summary>
+    /// <returns></returns>
+    public Boolean OpenComport()
+    {
+      if (!InitComPort())
+      {
+        return false;
+      }
+
+      try
+      {
+        myComPort.DataReceived += new SerialDataReceivedEventHandler(DataReceivedHandler);
+        // Code page 1252 maps every byte to one character, so bytes outside ASCII arrive as single
+        // characters instead of being replaced during decoding.
+        myComPort.Encoding = Encoding.GetEncoding(1252);
+        myComPort.Open();
+        // Null bytes must reach ReadExisting, because a null in the data is the signal to clear
+        // the screen.
+        myComPort.DiscardNull = false;
+
+        ComActive = true;
+        recievedTextString.Clear();
+        // The menu request goes out right after a successful open, and if it throws, the catch
+        // below reports an open error.
+        SendMenuRequest();
+        return true;
+      }
+      catch (Exception Exc)
+      {
+        if (Exc is UnauthorizedAccessException)
+        {
+          showError.Invoke(string.Format("Access to the com port '{0}' was denied", ComSetting.ComPort));
+          ComActive = false;
+        }
+        else
+        {
+          showError.Invoke(string.Format("Error while opening com-port '{0}'", ComSetting.ComPort));
+          ComActive = false;
+        }
+
+        return false;
+      }
+    }
+
+    /// <summary>
+    /// closes the Com-Port
+    /// </summary>
+    public void CloseComPort()
+    {
+      try
+      {
+        // Unsubscribing first keeps data that arrives during closing from reaching the handler.
+        myComPort.DataReceived -= new SerialDataReceivedEventHandler(DataReceivedHandler);
+        myComPort.Close();
+        ComActive = false;
+        recievedTextString.Clear();
+        try
+        {
+          // Dispose errors are ignored, because the port already counts as inactive at this point.
+          myComPort.Dispose();
+        }
+        catch (Exception)
+        {
+        }
+      }
+      catch (Exception Exc)
+      {
+        if (Exc is UnauthorizedAccessException)
+        {
+          showError.Invoke(string.Format("Access to the com port '{0}' was denied", ComSetting.ComPort));
+        }
+        else
+        {
+          showError.Invoke(string.Format("Error close Com-Port '{0}'", ComSetting.ComPort));
+        }
+      }
+    }
+
+    /// <summary>
+    /// Sends a command via Com-Port to MonitorSM with CRC-Checksum
+    /// </summary>
+    /// <param name="Command">string with command</param>
+    public void SendCommand(string Command)
+    {
+      // Non-ASCII characters are sent as '?' by the ASCII encoding.
+      byte[] b1 = Encoding.ASCII.GetBytes(Command);
+      // The extra last byte holds the checksum, so a 4-character command is sent as 5 bytes.
+      byte[] b2 = new byte[b1.Length + 1];
+      Array.Copy(b1, b2, b1.Length);
+
+      try
+      {
+        // The checksum covers only the command bytes, not the trailing slot it is written into.
+        b2[b2.Length - 1] =
+          Shared.Helper.CRC8.GetChecksum(b2, (b2.Length - 1));
+        myComPort.Write(b2, 0, b2.Length);
+      }
+      catch (Exception)
+      {
+        // Any write failure marks the link inactive and is still passed on to the caller.
+        ComActive = false;
+        throw;
+      }
+    }
+
+    /// <summary>
+    /// init the Com Port with the settings from ComSettings
+    /// </summary>
+    /// <returns></returns>
+    private Boolean InitComPort()
+    {
+      string[] allNames = SerialPort.GetPortNames();
+      if (allNames.Length == 0)
+      {
+        // can not find com port
+        showError.Invoke("no available com port found!Set communication port");
+        return false;
+      }
+      else if (allNames.Any(p => p == ComSetting.ComPort))
+      {
+        myComPort = new SerialPort();
+        myComPort.PortName = ComSetting.ComPort;
+        myComPort.BaudRate = ComSetting.Baudrate;
+        myComPort.DataBits = ComSetting.Databits;
+        myComPort.StopBits = ComSetting.Stopbits;
+        myComPort.Parity = ComSetting.Parity;
+        return true;
+      }
+      else
+      {
+        showError.Invoke(string.Format("specified Com-Port '{0}' is not available on this computer!", ComSetting.ComPort));
+        return false;
+      }
+    }
+
+    /// <summary>
+    /// Sends a "Menu" Command via Com-Port to MonitorSM with CRC-Checksum
+    /// </summary>
+    public void SendMenuRequest()
+    {
+      byte[] b1 = Encoding.ASCII.GetBytes("menu");
+      byte[] b2 = new byte[b1.Length + 1];
+      Array.Copy(b1, b2, b1.Length);
+
+      try
+      {
+        b2[b2.Length - 1] =
+          Shared.Helper.CRC8.GetChecksum(b2, ("menu".Length));
+        myComPort.Write(b2, 0, b2.Length);
+      }
+      catch (Exception)
+      {
+        ComActive = false;
+        throw;
+      }
+    }
+
+    /// <summary>
+    /// Handler in case arrived data is detected
+    /// </summary>
+    /// <param name="sender"></param>
+    /// <param name="e"></param>
+    private void DataReceivedHandler(object sender, SerialDataReceivedEventArgs e)
+    {
+      SerialPort com = (SerialPort)sender;
+      // Each chunk of data stops the pause timer, and it is restarted after the append, so the
+      // text is handed over only after TimeOutRecievedText milliseconds with no new data (250 ms
+      // by default).
+      recievedEndTimer.Interval = TimeOutRecievedText;
+      recievedEndTimer.Enabled = false;
+      try
+      {
+        recievedText = com.ReadExisting();
+        // The clear-screen flag stays set for the whole collected block and is reset only after
+        // that block has been handed to the caller.
+        if (recievedText.Contains("\0"))
+        {
+          sendWithClearScreen = true;
+        }
+
+        recievedTextString.Append(recievedText.Replace("\0", ""));
+      }
+      catch (System.IO.IOException)
+      {
+        // The timer was already stopped above, so when a read fails the text collected so far is
+        // not handed over until more data arrives.
+        return;
+      }
+
+      recievedEndTimer.Interval = TimeOutRecievedText;
+      recievedEndTimer.Enabled = true;
+    }
+
+    private void RecievedEnd_Elapsed(object sender, ElapsedEventArgs e)
+    {
+      // This runs on a timer thread, so the callback is invoked off the thread that opened the
+      // port.
+      recievedString(recievedTextString.ToString(), sendWithClearScreen);
+      recievedTextString.Clear();
+      recievedEndTimer.Interval = TimeOutRecievedText;
+      recievedEndTimer.Enabled = false;
+      sendWithClearScreen = false;
+    }
+
+    /// <summary>
+    /// in case of timeout, no response is received, raises the timeout error
+    /// </summary>
+    private void TimeoutComTimer_Elapsed(Object source, ElapsedEventArgs e)
+    {
+      timeoutComTimer.Enabled = false;
+      ComActive = false;
+      showError.Invoke(string.Format("Serial Monitor: no Communication Com-Port '{0}' !", ComSetting.ComPort));
+    }
+
+  }
+}
