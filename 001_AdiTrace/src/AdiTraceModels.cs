@@ -3,6 +3,11 @@ using Shared.Model;
 namespace AdiTrace
 {
     /// <summary>
+    /// Raised when a CSV import has finished.
+    /// </summary>
+    public delegate void CsvImportDoneHandler();
+
+    /// <summary>
     /// Holds one imported CSV row.
     /// </summary>
     public class AdiCsvRawData

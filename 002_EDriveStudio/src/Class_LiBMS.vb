@@ -557,6 +557,13 @@ Public Class BMS_Data
 End Class
 
 ''' <summary>
+''' Indexes into BMS_Para.Para of the parameters the program reads by name.
+''' </summary>
+Public Enum ParaId
+    zahl_von_zellen = 21
+End Enum
+
+''' <summary>
 ''' Fixed parameter table with keys 0 to 34. The second constructor argument is always the key plus
 ''' one.
 ''' </summary>

@@ -13,16 +13,6 @@ Imports MotorController
 Partial Public Class MainWindow
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Members declared with Dim inside a Structure are Public. Because it is a value type, every
-    ''' assignment or ByVal argument copies all three fields.
-    ''' </summary>
-    Private Structure EfficiencyData
-        Dim Efficiency As Double
-        Dim PowerFactor As Double
-        Dim MEPP As Double
-    End Structure
-
     Public Delegate Sub ResetView()
 
     Public Delegate Sub UpdateTraceControlCallback()
@@ -38,6 +28,16 @@ Partial Public Class MainWindow
         [ADI] = 1
         [BMS] = 2
     End Enum
+
+    ''' <summary>
+    ''' The drive whose channel CalcEfficiencyValues reads: the index into AdiTraceData.GetData.
+    ''' </summary>
+    Private Class Converter
+        Public Enum DriveId
+            Motor1 = 0
+            Motor2 = 1
+        End Enum
+    End Class
 
     Public Delegate Sub BNoSerial()
     Public Delegate Sub BComClosed()

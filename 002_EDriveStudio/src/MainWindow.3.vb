@@ -578,9 +578,9 @@ Partial Public Class MainWindow
         nudNrOfAdiCycles.Value = nrOfAdiSequenceCycles
 
         ' Any mode other than Single or Cycle shows as Continuous.
-        If adiSequenceMode = AdiSequenceMode.Single Then
+        If adiSequenceMode = AdiSequenceMode.SingleMode Then
             rbAdiSequenceModeSingle.Checked = True
-        ElseIf adiSequenceMode = AdiSequenceMode.Cycle Then
+        ElseIf adiSequenceMode = AdiSequenceMode.CycleMode Then
             rbAdiSequenceModeCycle.Checked = True
         Else
             rbAdiSequenceModeContinous.Checked = True

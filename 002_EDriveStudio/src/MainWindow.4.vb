@@ -903,7 +903,7 @@ Partial Public Class MainWindow
         End If
         TraceimportierenToolStripMenuItem.Visible = DeveloperMode
 
-        cbEnableAdiControl.Enabled = ES.Lic.ValidateLicenseAttibute("MotorControl")    'Motor Control invisible, wenn keine Lizenz
+        cbEnableAdiControl.Enabled = Lic.ValidateLicenseAttibute("MotorControl")    'Motor Control invisible, wenn keine Lizenz
 
         btnMenu.Enabled = SerialComActive
         btnSend.Enabled = SerialComActive

@@ -196,7 +196,6 @@ Partial Public Class MainWindow
         End If
     End Sub
 
-    Private Delegate Sub AllParaRequestedDelegate()
     Private Sub AllParaRequestedEvent() Handles BCom.ReadParaOk
         Dim d As AllParaRequestedDelegate = New AllParaRequestedDelegate(AddressOf AllParaRequested)
         If dlgBmsPara IsNot Nothing Then

@@ -391,7 +391,7 @@ Partial Public Class MainWindow
                 Invoke(AdiURT)
             End If
         Else
-            If adiSequenceMode = AdiSequenceMode.Single Then
+            If adiSequenceMode = AdiSequenceMode.SingleMode Then
                 If cbAutoTrace.Checked Then
                     autoTraceStopRequest = True
                 End If
@@ -402,7 +402,7 @@ Partial Public Class MainWindow
                 ' owns the form's controls.
                 Dim AdiStopSub As New AdiStop(AddressOf Adis)
                 Invoke(AdiStopSub)
-            ElseIf adiSequenceMode = AdiSequenceMode.Cycle Then
+            ElseIf adiSequenceMode = AdiSequenceMode.CycleMode Then
                 currentAdiSequenceCycle += 1
                 ' Cycle 1 is started by StartAdiSequence, so with nrOfAdiSequenceCycles = 3 the
                 ' table wraps twice and stops when the counter reaches 4.
@@ -622,7 +622,7 @@ Partial Public Class MainWindow
         AdiSequenceIndex += 1
         lblRT.Visible = Not _isServer
         lblAdiSequenceRunning.Visible = True
-        If adiSequenceMode = AdiSequenceMode.Cycle Then
+        If adiSequenceMode = AdiSequenceMode.CycleMode Then
             lblAdiC.Visible = Not _isServer
             lblAdiCycles.Visible = Not _isServer
         End If
@@ -673,7 +673,7 @@ Partial Public Class MainWindow
         rbAdiSequenceModeCycle.Enabled = True
         rbAdiSequenceModeSingle.Enabled = True
         ' The cycle count box is re-enabled only in cycle mode, matching the mode that uses it.
-        If adiSequenceMode = AdiSequenceMode.Cycle Then
+        If adiSequenceMode = AdiSequenceMode.CycleMode Then
             nudNrOfAdiCycles.Enabled = True
         End If
     End Sub

@@ -613,6 +613,15 @@ Partial Public Class MainWindow
         UpdateControls()
     End Sub
 
+    ''' <summary>
+    ''' Shows received serial-monitor text; clearScreen (the text came with a NUL) empties the box
+    ''' first.
+    ''' </summary>
+    Private Sub tbSerialOutput_TextChanged(text As String, clearScreen As Boolean)
+        If clearScreen Then tbSerialOutput.Clear()
+        tbSerialOutput.AppendText(text)
+    End Sub
+
     Public Sub DisplayRecievedString(s As String, b As Boolean)
         Try
             ' Empty messages are ignored. Invoke runs the update on the thread that owns the

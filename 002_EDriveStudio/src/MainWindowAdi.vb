@@ -62,27 +62,27 @@ Partial Public Class MainWindow
     ''' </summary>
     Private Sub RadioButtonAdiSequence_CheckedChanged(sender As Object, e As EventArgs) Handles rbAdiSequenceModeSingle.CheckedChanged, rbAdiSequenceModeCycle.CheckedChanged, rbAdiSequenceModeContinous.CheckedChanged
         If rbAdiSequenceModeCycle.Checked Then
-            adiSequenceMode = [Shared].Model.AdiSequenceMode.SingleCycle
+            adiSequenceMode = [Shared].Model.AdiSequenceMode.CycleMode
         ElseIf rbAdiSequenceModeContinous.Checked Then
-            adiSequenceMode = [Shared].Model.AdiSequenceMode.Continuous
+            adiSequenceMode = [Shared].Model.AdiSequenceMode.ContinuousMode
         Else
-            adiSequenceMode = [Shared].Model.AdiSequenceMode.Single
+            adiSequenceMode = [Shared].Model.AdiSequenceMode.SingleMode
         End If
 
         Select Case adiSequenceMode
-            Case [Shared].Model.AdiSequenceMode.Single
+            Case [Shared].Model.AdiSequenceMode.SingleMode
                 nudNrOfAdiCycles.Enabled = False
                 lblNrOfAdiCycles.Enabled = False
 
                 cbAutoTrace.Enabled = True
 
-            Case [Shared].Model.AdiSequenceMode.SingleCycle
+            Case [Shared].Model.AdiSequenceMode.CycleMode
                 nudNrOfAdiCycles.Enabled = True
                 lblNrOfAdiCycles.Enabled = True
 
                 cbAutoTrace.Enabled = True
 
-            Case [Shared].Model.AdiSequenceMode.Continuous
+            Case [Shared].Model.AdiSequenceMode.ContinuousMode
                 nudNrOfAdiCycles.Enabled = False
                 lblNrOfAdiCycles.Enabled = False
 

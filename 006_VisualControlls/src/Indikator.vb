@@ -17,13 +17,19 @@ Public Class Indikator
 #Region " Eigenschaften "
 
     ''' <summary>
-    ''' Green is painted as LimeGreen.
+    ''' Green and Ok are painted as LimeGreen; Aus and Off (no colour) as Gainsboro, hellrot as
+    ''' LightCoral, Reset as White.
     ''' </summary>
     Public Enum EStatus
         White = 0
         Red = 1
         Green = 2
         Yellow = 3
+        Aus = 4
+        Off = 5
+        hellrot = 6
+        Reset = 7
+        Ok = 8
     End Enum
 
     Private iStatus As EStatus
@@ -91,6 +97,23 @@ Public Class Indikator
 
 #Region " Funktionen "
 
+    Private Shared Function StatusColor(ByVal Status As EStatus) As Color
+        Select Case Status
+            Case EStatus.Yellow
+                Return Color.Yellow
+            Case EStatus.Green, EStatus.Ok
+                Return Color.LimeGreen
+            Case EStatus.Red
+                Return Color.Red
+            Case EStatus.hellrot
+                Return Color.LightCoral
+            Case EStatus.Aus, EStatus.Off
+                Return Color.Gainsboro
+            Case Else
+                Return Color.White
+        End Select
+    End Function
+
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 
         MyBase.OnPaint(e)
@@ -127,29 +150,11 @@ Public Class Indikator
 
         ' Disabled lamps are filled DarkGray whatever the status.
         If Me.Enabled Then
-            Select Case Me.iStatus
-                Case EStatus.White
-                    g.FillEllipse(Brushes.White, 0, 0, (H - 1), (H - 1))
-                Case EStatus.Yellow
-                    g.FillEllipse(Brushes.Yellow, 0, 0, (H - 1), (H - 1))
-                Case EStatus.Green
-                    g.FillEllipse(Brushes.LimeGreen, 0, 0, (H - 1), (H - 1))
-                Case EStatus.Red
-                    g.FillEllipse(Brushes.Red, 0, 0, (H - 1), (H - 1))
-            End Select
+            g.FillEllipse(New SolidBrush(StatusColor(Me.iStatus)), 0, 0, (H - 1), (H - 1))
 
             If iDoubleStatus = True Then
-                Select Case Me.iStatus2
-                    Case EStatus.White
-                        ' The second lamp sits at x 17: a 14 px lamp plus a 3 px gap.
-                        g.FillEllipse(Brushes.White, 17, 0, (H - 1), (H - 1))
-                    Case EStatus.Yellow
-                        g.FillEllipse(Brushes.Yellow, 17, 0, (H - 1), (H - 1))
-                    Case EStatus.Green
-                        g.FillEllipse(Brushes.LimeGreen, 17, 0, (H - 1), (H - 1))
-                    Case EStatus.Red
-                        g.FillEllipse(Brushes.Red, 17, 0, (H - 1), (H - 1))
-                End Select
+                ' The second lamp sits at x 17: a 14 px lamp plus a 3 px gap.
+                g.FillEllipse(New SolidBrush(StatusColor(Me.iStatus2)), 17, 0, (H - 1), (H - 1))
             End If
         Else
             g.FillEllipse(New SolidBrush(AktiveFarbe), 0, 0, (H - 1), (H - 1))
