@@ -19,8 +19,9 @@ namespace AdiTrace
         {
             get
             {
+                BuildArray();
                 if (newArray == null) return 0;
-                return newArray.GetUpperBound(0);
+                return newArray.GetLength(0);
             }
         }
 
@@ -103,6 +104,7 @@ namespace AdiTrace
             }
 
             deviceDataList.Add(adiChannelData);
+            newArray = null;
         }
 
         public void AddData(byte deviceNr, AdiData adidata, ControlData cdata)
@@ -130,17 +132,31 @@ namespace AdiTrace
             }
 
             deviceDataList.Add(adiChannelData);
+            newArray = null;
         }
 
         public AdiChannelData[] GetData(int index)
         {
             AdiChannelData[] channelData = new AdiChannelData[2];
-            if (index > newArray.GetUpperBound(0)) return channelData;
+            BuildArray();
+            if (newArray == null || index > newArray.GetUpperBound(0)) return channelData;
 
             channelData[0] = newArray[index, 0];
             channelData[1] = newArray[index, 1];
 
             return channelData;
+        }
+
+        /// <summary>
+        /// Recording and Load fill only the list; the rows are built from it when first read.
+        /// </summary>
+        private void BuildArray()
+        {
+            if (newArray == null && deviceDataList.Count > 0)
+            {
+                GetTimeSpan();
+                newArray = GetChannelDataArray(deviceDataList);
+            }
         }
 
         public void Save(string filename)
@@ -176,6 +192,7 @@ namespace AdiTrace
                         BinaryFormatter bformatter = new BinaryFormatter();
 
                         deviceDataList.Clear();
+                        newArray = null;
 
                         byte traceVersion_ = (byte)bformatter.Deserialize(stream);
                         if (traceVersion_ == 2)
@@ -185,12 +202,13 @@ namespace AdiTrace
                         }
                         else
                         {
-                            throw new TraceVersionUnsupportedException(filename);
+                            ShowError(new TraceVersionUnsupportedException(filename));
                         }
                     }
                 }
-                catch (IOException)
+                catch (Exception)
                 {
+                    ShowError(new TracefileNotReadableExceptionException(filename));
                 }
             }
         }
@@ -404,6 +422,10 @@ namespace AdiTrace
                     sbCsv.Append(item?.CData.McValue4);
                     sbCsv.Append(";");
                 }
+                else
+                {
+                    sbCsv.Append(";;;;;;");
+                }
                 sbCsv.Append(item?.AdiData.AdiTxCnt);
                 sbCsv.Append(";");
                 sbCsv.Append(item?.AdiData.AdiRxCnt);
@@ -522,7 +544,7 @@ namespace AdiTrace
             }
 
 
-            do
+            while (i < adiChannelDataList.Count)
             {
                 currentChannelNr = adiChannelDataList[i].ChannelNr;
                 if (currentChannelNr == previousChannelNr)
@@ -533,7 +555,7 @@ namespace AdiTrace
                 else
                 {
                     int duration = GetDuration(i - 1, i, adiChannelDataList);
-                    if (duration > timespan)
+                    if (duration > timespan || adiChannelDataArray[arrayRowIndex, currentChannelNr - 1] != null)
                     {
                         arrayRowIndex++;
                         adiChannelDataArray[arrayRowIndex, currentChannelNr - 1] = adiChannelDataList[i];
@@ -546,11 +568,11 @@ namespace AdiTrace
                 }
                 previousChannelNr = currentChannelNr;
                 i++;
-            } while ((i < adiChannelDataList.Count));
+            }
 
-            AdiChannelData[,] adiChannelDataArrayNew = new AdiChannelData[arrayRowIndex, 2];
+            AdiChannelData[,] adiChannelDataArrayNew = new AdiChannelData[arrayRowIndex + 1, 2];
 
-            for (int j = 0; j < arrayRowIndex; j++)
+            for (int j = 0; j <= arrayRowIndex; j++)
             {
                 adiChannelDataArrayNew[j, 0] = adiChannelDataArray[j, 0];
                 adiChannelDataArrayNew[j, 1] = adiChannelDataArray[j, 1];
@@ -709,7 +731,7 @@ namespace AdiTrace
                 double valueDouble;
 
 
-                for (int i = 1; i < lines.GetUpperBound(0); i++)
+                for (int i = 1; i <= lines.GetUpperBound(0); i++)
                 {
                     string[] values = lines[i].Split(';');
                     int dataRowItemChecked = CheckDataRowItems(lines[i]);
@@ -978,16 +1000,7 @@ namespace AdiTrace
 
                 if ((adiChannelDataList != null))
                 {
-                    foreach (var item in adiChannelDataList)
-                    {
-                        AdiChannelData adiChannelData = new AdiChannelData();
-                        adiChannelData.ChannelNr = 1;
-                        adiChannelData.AdiData = item.AdiData;
-                        adiChannelData.AddData = item.AddData;
-                        adiChannelData.GpsData = item.GpsData;
-
-                        deviceDataList.Add(adiChannelData);
-                    }
+                    deviceDataList.AddRange(adiChannelDataList);
                     GetTimeSpan();
                     newArray = GetChannelDataArray(deviceDataList);
                 }
@@ -1031,7 +1044,7 @@ object sender, RunWorkerCompletedEventArgs e)
             double valueDouble;
 
 
-            for (int i = 1; i < lines.GetUpperBound(0); i++)
+            for (int i = 1; i <= lines.GetUpperBound(0); i++)
             {
                 string[] values = lines[i].Split(';');
 
@@ -1097,54 +1110,86 @@ object sender, RunWorkerCompletedEventArgs e)
                 ushort.TryParse(values[18], out valueUshort);
                 adiData.StatusWord = valueUshort;
 
-                byte.TryParse(values[20], out valueByte);
+                byte.TryParse(values[19], out valueByte);
                 adiData.P19_ErrorByte = valueByte;
 
-                byte.TryParse(values[21], out valueByte);
+                byte.TryParse(values[20], out valueByte);
                 adiData.P20_Reserved = valueByte;
 
-                byte.TryParse(values[22], out valueByte);
+                byte.TryParse(values[21], out valueByte);
                 adiData.P21_Throttle = valueByte;
 
 
-                int.TryParse(values[23], out valueInt);
+                int.TryParse(values[22], out valueInt);
                 adiData.P22_TorqueSensor = (ushort)valueInt;
 
-                uint.TryParse(values[27], out valueUint);
+                uint.TryParse(values[23], out valueUint);
                 adiData.ErrorwordMC300 = valueUint;
 
-                uint.TryParse(values[29], out valueUint);
-                adiData.ErrorwordBms01 = valueUint;
-
-                uint.TryParse(values[30], out valueUint);
-                adiData.ErrorwordBms02 = valueUint;
-
-                uint.TryParse(values[31], out valueUint);
-                adiData.ErrorwordBms03 = valueUint;
-
-                uint.TryParse(values[32], out valueUint);
-                adiData.ErrorwordBms04 = valueUint;
-
-                uint.TryParse(values[33], out valueUint);
-                adiData.ErrorwordBms05 = valueUint;
-
-                uint.TryParse(values[34], out valueUint);
-                adiData.ErrorwordBms06 = valueUint;
-
-                uint.TryParse(values[35], out valueUint);
-                adiData.ErrorwordBms07 = valueUint;
-
-                uint.TryParse(values[36], out valueUint);
-                adiData.ErrorwordBms08 = valueUint;
-
-                uint.TryParse(values[28], out valueUint);
+                uint.TryParse(values[24], out valueUint);
                 adiData.WarnwordMC300 = valueUint;
 
+                uint[] errorwordsBms = new uint[8];
+                for (int k = 0; k < 8; k++)
+                {
+                    uint.TryParse(values[25 + k], out errorwordsBms[k]);
+                }
+                adiData.ErrorwordBms01 = errorwordsBms[0];
+                adiData.ErrorwordBms02 = errorwordsBms[1];
+                adiData.ErrorwordBms03 = errorwordsBms[2];
+                adiData.ErrorwordBms04 = errorwordsBms[3];
+                adiData.ErrorwordBms05 = errorwordsBms[4];
+                adiData.ErrorwordBms06 = errorwordsBms[5];
+                adiData.ErrorwordBms07 = errorwordsBms[6];
+                adiData.ErrorwordBms08 = errorwordsBms[7];
 
+                // The MC columns are empty where the trace was recorded without control data.
+                ControlData controlData = null;
+                if (ushort.TryParse(values[33], out valueUshort))
+                {
+                    controlData = new ControlData();
+                    controlData.McSetpoint = valueUshort;
+                    byte.TryParse(values[34], out valueByte);
+                    controlData.McTorque = valueByte;
+                    byte.TryParse(values[35], out valueByte);
+                    controlData.McValue1 = valueByte;
+                    byte.TryParse(values[36], out valueByte);
+                    controlData.McValue2 = valueByte;
+                    byte.TryParse(values[37], out valueByte);
+                    controlData.McValue3 = valueByte;
+                    byte.TryParse(values[38], out valueByte);
+                    controlData.McValue4 = valueByte;
+                }
+
+                ushort.TryParse(values[39], out valueUshort);
+                adiData.AdiTxCnt = valueUshort;
+                ushort.TryParse(values[40], out valueUshort);
+                adiData.AdiRxCnt = valueUshort;
+                ushort.TryParse(values[41], out valueUshort);
+                adiData.BmsTxCnt = valueUshort;
+                ushort.TryParse(values[42], out valueUshort);
+                adiData.BmsRxCnt = valueUshort;
+
+                byte.TryParse(values[43], out valueByte);
+                adiData.TempMotorCalc = valueByte;
+                byte.TryParse(values[44], out valueByte);
+                adiData.Temp1Motor = valueByte;
+                byte.TryParse(values[45], out valueByte);
+                adiData.Temp2Motor = valueByte;
+                byte.TryParse(values[46], out valueByte);
+                adiData.TempSteller1 = valueByte;
+                byte.TryParse(values[47], out valueByte);
+                adiData.TempSteller2 = valueByte;
+                byte.TryParse(values[48], out valueByte);
+                adiData.TeachReq = valueByte;
+                byte.TryParse(values[49], out valueByte);
+                adiData.FrgDelay = valueByte;
 
                 AdiChannelData adiChannelData = new AdiChannelData();
+                byte.TryParse(values[0], out adiChannelData.ChannelNr);
                 adiChannelData.AdiData = adiData;
                 adiChannelData.AddData = additionalData;
+                adiChannelData.CData = controlData;
                 adiChannelDataList.Add(adiChannelData);
             }
             return adiChannelDataList;

@@ -450,6 +450,7 @@ Partial Public Class MainWindow
 
         BmsTraceData = New BmsTraceData(AddressOf Me.ShowError)
         BmsTraceData.Load(Filename)
+        NrOfCells = BmsTraceData.NrOfCells
 
         TraceType = TraceTypes.BMS
 
