@@ -105,7 +105,8 @@ Public Class ADI_Com
                     .DataBits = DataBits
                     .StopBits = StopBits
                     .Parity = Parity
-                    .ReceivedBytesThreshold = 1
+                    ' ReceivedBytesThreshold keeps its default of 1: Mono's SerialPort throws
+                    ' NotImplementedException when it is set.
                 End With
                 Exit Sub
             End If
@@ -127,6 +128,7 @@ Public Class ADI_Com
             TimeOutCom.Enabled = True
             ByteList.Clear()
             myComPort.Open()
+            SerialPortEvents.MonoDataReceived.Watch(myComPort)
             ComActive = True
             Return True
         Catch ex As System.UnauthorizedAccessException
@@ -252,10 +254,8 @@ Public Class ADI_Com
         Dim Byte1, Byte2, Byte3 As Byte
         Dim Found As Boolean = False
 #Region "checked"
-        ' Runs only with at least 88 bytes buffered, one more than a telegram. With exactly 87
-        ' bytes nothing happens here, and the bytes stay in ByteList until the next DataReceived
-        ' call adds more.
-        If ByteList.Count - 1 >= 87 Then
+        ' Runs as soon as one whole telegram (87 bytes) is buffered.
+        If ByteList.Count >= 87 Then
             AnzahlBytes = ByteList.Count - 87
             ' Every start position up to Count - 87 leaves room for a full 87-byte telegram, so
             ' the header reads and the copy below stay inside the list.

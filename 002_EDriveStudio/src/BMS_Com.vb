@@ -162,7 +162,8 @@ Public Class BMS_Com
                         .DataBits = DataBits
                         .StopBits = StopBits
                         .Parity = Parity
-                        .ReceivedBytesThreshold = 1
+                        ' ReceivedBytesThreshold keeps its default of 1: Mono's SerialPort throws
+                        ' NotImplementedException when it is set.
                     End With
                     Exit Sub
                 End If
@@ -191,6 +192,7 @@ Public Class BMS_Com
             ' below is queued because the first one sets Busy.
             SerialOk = False
             myComPort.Open()
+            SerialPortEvents.MonoDataReceived.Watch(myComPort)
             SendRequest(Command.BMS_RD_SERNR, 0)
             SendRequest(Command.BMS_RD_PARAMETER, 0)
 

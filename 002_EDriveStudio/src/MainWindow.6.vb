@@ -272,6 +272,7 @@ Partial Public Class MainWindow
         AdiCom2.EnableControl = Lic.ValidateLicenseAttibute("MotorControl") AndAlso cbEnableAdiControl.Checked
         ' The next channel-1 frame reseeds the efficiency filter.
         WaitForFirstComData = True
+        WaitForFirstComData2 = True
         AdiCom.OpenComPort()
         ' The second port is opened only in dual-channel mode.
         If DualChannel Then
@@ -331,12 +332,12 @@ Partial Public Class MainWindow
         If VisSettings.EnableEfficiency Then
             Dim e As EfficiencyData = CalcEfficiencyValues(AdiData2)
             If WaitForFirstComData2 Then
-                EffValueEff2 = MeanCalcEff.ClearAndPushNextValue(e.Efficiency, CUShort(VisSettings.EffFilter))
-                EffValuePf2 = MeanCalcPf.ClearAndPushNextValue(e.PowerFactor, CUShort(VisSettings.EffFilter))
+                EffValueEff2 = MeanCalcEff2.ClearAndPushNextValue(e.Efficiency, CUShort(VisSettings.EffFilter))
+                EffValuePf2 = MeanCalcPf2.ClearAndPushNextValue(e.PowerFactor, CUShort(VisSettings.EffFilter))
                 WaitForFirstComData2 = False
             Else
-                EffValueEff2 = MeanCalcEff.PushNextValue(e.Efficiency)
-                EffValuePf2 = MeanCalcPf.PushNextValue(e.PowerFactor)
+                EffValueEff2 = MeanCalcEff2.PushNextValue(e.Efficiency)
+                EffValuePf2 = MeanCalcPf2.PushNextValue(e.PowerFactor)
             End If
             EffValueMepp2 = e.MEPP
         End If

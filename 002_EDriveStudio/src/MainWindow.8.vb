@@ -140,7 +140,7 @@ Partial Public Class MainWindow
             tbAdiRpm.Value = 0
             tboxAdiTorque.Text = 0
             tbAdiTorque.Value = 0
-            tbAdiValue1.Text = 0
+            tBoxAdiValue1.Text = 0
             tbAdiValue1.Value = 0
             tBoxAdiValue2.Text = 0
             tbAdiValue2.Value = 0

@@ -149,6 +149,8 @@ Partial Public Class MainWindow
 	'Construct moving average for calc
 	Private MeanCalcEff As MovingAverage
 	Private MeanCalcPf As MovingAverage
+	Private MeanCalcEff2 As New MovingAverage
+	Private MeanCalcPf2 As New MovingAverage
 
 	Private WaitForFirstComData As Boolean
 	Private WaitForFirstComData2 As Boolean

@@ -84,6 +84,7 @@ namespace SerialMonitor
         // characters instead of being replaced during decoding.
         myComPort.Encoding = Encoding.GetEncoding(1252);
         myComPort.Open();
+        SerialPortEvents.MonoDataReceived.Watch(myComPort);
         // Null bytes must reach ReadExisting, because a null in the data is the signal to clear
         // the screen.
         myComPort.DiscardNull = false;

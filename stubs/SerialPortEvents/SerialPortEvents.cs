@@ -1,0 +1,55 @@
+// Stand-in for a part of the serial port that Mono lacks: Mono's SerialPort declares DataReceived
+// but never raises it on Linux. Watch raises it for one open port, as the .NET Framework does,
+// whenever new bytes have arrived; on the .NET Framework itself it does nothing.
+using System;
+using System.IO.Ports;
+using System.Reflection;
+using System.Threading;
+
+namespace SerialPortEvents
+{
+    public static class MonoDataReceived
+    {
+        private static readonly MethodInfo onDataReceived = typeof(SerialPort).GetMethod(
+            "OnDataReceived", BindingFlags.Instance | BindingFlags.NonPublic, null, new[] { typeof(SerialDataReceivedEventArgs) }, null);
+
+        /// <summary>
+        /// Starts raising DataReceived for port until it is closed. Call it after Open.
+        /// </summary>
+        public static void Watch(SerialPort port)
+        {
+            if (Type.GetType("Mono.Runtime") == null || onDataReceived == null)
+                return;
+
+            var args = (SerialDataReceivedEventArgs)Activator.CreateInstance(typeof(SerialDataReceivedEventArgs),
+                BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public, null, new object[] { SerialData.Chars }, null);
+            var thread = new Thread(() =>
+            {
+                int seen = 0;
+                try
+                {
+                    while (port.IsOpen)
+                    {
+                        int count = port.BytesToRead;
+                        if (count > seen)
+                        {
+                            onDataReceived.Invoke(port, new object[] { args });
+                            seen = port.IsOpen ? port.BytesToRead : 0;
+                        }
+                        else
+                        {
+                            seen = count;
+                            Thread.Sleep(5);
+                        }
+                    }
+                }
+                catch (Exception)
+                {
+                    // The port was closed or disposed while it was read: the watch ends with it.
+                }
+            });
+            thread.IsBackground = true;
+            thread.Start();
+        }
+    }
+}
