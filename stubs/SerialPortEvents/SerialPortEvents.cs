@@ -1,6 +1,6 @@
 // Stand-in for a part of the serial port that Mono lacks: Mono's SerialPort declares DataReceived
-// but never raises it on Linux. Watch raises it for one open port, as the .NET Framework does,
-// whenever new bytes have arrived; on the .NET Framework itself it does nothing.
+// but never raises it on Linux. Watch raises it for one open port while bytes are waiting to be
+// read (every handler of this program reads all of them); on the .NET Framework it does nothing.
 using System;
 using System.IO.Ports;
 using System.Reflection;
@@ -25,22 +25,14 @@ namespace SerialPortEvents
                 BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public, null, new object[] { SerialData.Chars }, null);
             var thread = new Thread(() =>
             {
-                int seen = 0;
                 try
                 {
                     while (port.IsOpen)
                     {
-                        int count = port.BytesToRead;
-                        if (count > seen)
-                        {
+                        if (port.BytesToRead > 0)
                             onDataReceived.Invoke(port, new object[] { args });
-                            seen = port.IsOpen ? port.BytesToRead : 0;
-                        }
                         else
-                        {
-                            seen = count;
                             Thread.Sleep(5);
-                        }
                     }
                 }
                 catch (Exception)
