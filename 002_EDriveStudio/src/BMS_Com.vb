@@ -246,6 +246,7 @@ Public Class BMS_Com
 
             SerialOk = False
             iBusy = False
+            RequestQueue.Clear()
 
             Try
                 myComPort.Dispose()
@@ -442,7 +443,12 @@ Public Class BMS_Com
                     RequestedCommand = Command.noCommand
                     ClearComPortGapCounter()
 
+                    ' The link is idle before the prompt runs, so the BMS_WR_SERNR it sends goes out
+                    ' at once instead of waiting in the queue.
+                    iBusy = False
+                    SetEvents()
                     RaiseEvent NoSerialOnBMS()
+                    Exit Sub
 
                 Else
                     MsgBox("Error RequestedCommand <> Command - BMS_RD_SERNR")
@@ -456,6 +462,7 @@ Public Class BMS_Com
                 Debug.WriteLine("<Data requested BMS Command: " & ReceivedCommand & " Value: " & Value.ToString)
 
                 If ReceivedCommand.Trim = "BMS_WR_SERNR_OK" Then
+                    SerialOk = True
                     RequestedCommand = Command.noCommand
                     ClearComPortGapCounter()
                     MsgBox("Seriennummer erfolgreich geschrieben")
@@ -690,9 +697,9 @@ Public Class BMS_Com
                     SetEvents()
                 End If
 
-            ' Replies to BMS_WR_P_01 through BMS_WR_P_27 end the request without checking the
+            ' Replies to BMS_WR_P_01 through BMS_WR_P_35 end the request without checking the
             ' echoed name or value.
-            Case 101 To 127
+            Case 101 To 135
                 ReceivedCommand = Left(System.Text.Encoding.GetEncoding(1252).GetString(ReadByte), 16)
                 Value = BitConverter.ToInt32(ReadByte, 16)
                 ClearComPortGapCounter()

@@ -18,9 +18,8 @@ Public Class FrmBmsPara
         DGV_BMS.Columns(0).Width = 130
         DGV_BMS.Columns(1).Width = 50
 
-        ' Rows are created once for entries 0 to 26, so Para needs at least 27 entries here and
-        ' WriteBmsPara must get no more.
-        For i As Integer = 0 To 26
+        ' One row per entry of the parameter table, which WriteBmsPara fills.
+        For i As Integer = 0 To Parameter.Para.Count - 1
             DGV_BMS.Rows.Add()
             DGV_BMS(0, i).Value = Parameter.Para(i).Name
         Next

@@ -57,7 +57,7 @@ Partial Public Class MainWindow
 	Private NrOfCells As Integer
 	Private BmsFastIntervall As Integer
 	Private BmsSlowRate As Integer
-	Private dlgBmsPara As FrmBmsPara
+	Private dlgBmsPara As New FrmBmsPara
 	Private dlgViewBmsMsg As FrmViewBmsMsg
 	Private AppCloseRequestBCom As Boolean
 	Private BComDisconnectRequest As Boolean
