@@ -86,8 +86,8 @@ namespace SerialMonitor
         myComPort.Open();
         SerialPortEvents.MonoDataReceived.Watch(myComPort);
         // Null bytes must reach ReadExisting, because a null in the data is the signal to clear
-        // the screen.
-        myComPort.DiscardNull = false;
+        // the screen. DiscardNull keeps its default of false: Mono's SerialPort throws
+        // NotImplementedException when it is set.
 
         ComActive = true;
         recievedTextString.Clear();

@@ -70,9 +70,10 @@ def main():
     start = read_values(args.values, DEFAULTS)
     serial = start['serial']
     logged_in = bool(start['logged_in'])
-    # Parameter nn (1..35): value, min, max; p21 is the number of cells.
+    # Block BMS_RD_P_nn (1..35) fills the program's Para(nn - 1): value, min, max. Para(21), the
+    # number of cells, comes in block 22.
     params = {n: [0, 0, 1000] for n in range(1, 36)}
-    params[21] = [start['cells'], 1, 18]
+    params[22] = [start['cells'], 1, 18]
     for n in params:
         if 'p%02d' % n in start:
             params[n] = (numbers(start['p%02d' % n]) + [0, 0, 0])[:3]
