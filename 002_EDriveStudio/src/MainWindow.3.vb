@@ -486,6 +486,7 @@ Partial Public Class MainWindow
         ' Read Adi settings
         If My.Settings.AdiNenndrehzahl > 10 Then AdiNenndrehzahl = My.Settings.AdiNenndrehzahl Else AdiNenndrehzahl = 2500
         If My.Settings.AdiExponent <> Nothing Then AdiExponent = My.Settings.AdiExponent Else AdiExponent = 0.5
+        AdiOffset = My.Settings.AdiOffset
 
         ' Write Adi Settings to View
         tbAdiNenn.Text = AdiNenndrehzahl.ToString("0")

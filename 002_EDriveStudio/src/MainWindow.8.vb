@@ -570,13 +570,8 @@ Partial Public Class MainWindow
     End Sub
 
     Private Sub PreStopAdiSequence()
+        ' StopAdiSequence stops and exports the auto trace (AutoTraceStop).
         StopAdiSequence()
-        If cbAutoTrace.Checked Then
-            TraceStop()
-            TraceExport(tbAutoTracePathAndFilename.Text)
-            SavedTraceName = tbAutoTracePathAndFilename.Text
-            TraceSaved = True
-        End If
     End Sub
 
 
