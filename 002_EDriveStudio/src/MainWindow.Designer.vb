@@ -1430,7 +1430,6 @@ Partial Class MainWindow
         Me.DgvAdi.BorderStyle = System.Windows.Forms.BorderStyle.None
         Me.DgvAdi.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         resources.ApplyResources(Me.DgvAdi, "DgvAdi")
-        Me.DgvAdi.ContextMenuStrip = Me.ContextMenuStrip1
         Me.DgvAdi.Name = "DgvAdi"
         Me.DgvAdi.ShowCellErrors = False
         Me.DgvAdi.ShowCellToolTips = False
