@@ -1129,19 +1129,29 @@ object sender, RunWorkerCompletedEventArgs e)
                 uint.TryParse(values[24], out valueUint);
                 adiData.WarnwordMC300 = valueUint;
 
-                uint[] errorwordsBms = new uint[8];
-                for (int k = 0; k < 8; k++)
-                {
-                    uint.TryParse(values[25 + k], out errorwordsBms[k]);
-                }
-                adiData.ErrorwordBms01 = errorwordsBms[0];
-                adiData.ErrorwordBms02 = errorwordsBms[1];
-                adiData.ErrorwordBms03 = errorwordsBms[2];
-                adiData.ErrorwordBms04 = errorwordsBms[3];
-                adiData.ErrorwordBms05 = errorwordsBms[4];
-                adiData.ErrorwordBms06 = errorwordsBms[5];
-                adiData.ErrorwordBms07 = errorwordsBms[6];
-                adiData.ErrorwordBms08 = errorwordsBms[7];
+                uint.TryParse(values[25], out valueUint);
+                adiData.ErrorwordBms01 = valueUint;
+
+                uint.TryParse(values[26], out valueUint);
+                adiData.ErrorwordBms02 = valueUint;
+
+                uint.TryParse(values[27], out valueUint);
+                adiData.ErrorwordBms03 = valueUint;
+
+                uint.TryParse(values[28], out valueUint);
+                adiData.ErrorwordBms04 = valueUint;
+
+                uint.TryParse(values[29], out valueUint);
+                adiData.ErrorwordBms05 = valueUint;
+
+                uint.TryParse(values[30], out valueUint);
+                adiData.ErrorwordBms06 = valueUint;
+
+                uint.TryParse(values[31], out valueUint);
+                adiData.ErrorwordBms07 = valueUint;
+
+                uint.TryParse(values[32], out valueUint);
+                adiData.ErrorwordBms08 = valueUint;
 
                 // The MC columns are empty where the trace was recorded without control data.
                 ControlData controlData = null;
