@@ -1,6 +1,7 @@
 // Stand-in for a part of the serial port that Mono lacks: Mono's SerialPort declares DataReceived
 // but never raises it on Linux. Watch raises it for one open port while bytes are waiting to be
 // read (every handler of this program reads all of them); on the .NET Framework it does nothing.
+// An exception thrown by a handler ends the watch and is written to standard error.
 using System;
 using System.IO.Ports;
 using System.Reflection;
@@ -32,8 +33,13 @@ namespace SerialPortEvents
                         if (port.BytesToRead > 0)
                             onDataReceived.Invoke(port, new object[] { args });
                         else
-                            Thread.Sleep(5);
+                            Thread.Sleep(1);
                     }
+                }
+                catch (TargetInvocationException e) when (port.IsOpen)
+                {
+                    // A handler failed on an open port: the watch ends, as the program would.
+                    Console.Error.WriteLine("DataReceived handler of " + port.PortName + " failed: " + e.InnerException);
                 }
                 catch (Exception)
                 {

@@ -15,7 +15,7 @@ import struct
 import sys
 import time
 
-from common import crc8, open_port, read_values
+from common import crc8, open_port, read_values, send
 
 DEFAULTS = {'pwm': 1200, 'voltage': 0.0, 'battery_current': 0.0, 'rpm': 0, 'temp_battery': 0, 'temp_motor': 0,
             'temp_controller': 0, 'bms_status': 0, 'motor_current': 0, 'capacity': 0.0, 'minutes': 0, 'status': 0,
@@ -74,7 +74,7 @@ def main():
         if time.monotonic() >= next_frame:
             next_frame += args.interval / 1000
             if not args.silent:
-                os.write(fd, frame(read_values(args.values, DEFAULTS)))
+                send(fd, frame(read_values(args.values, DEFAULTS)))
 
 
 if __name__ == '__main__':

@@ -14,7 +14,7 @@ import struct
 import sys
 import time
 
-from common import crc8, open_port, read_values
+from common import crc8, open_port, read_values, send
 
 DEFAULTS = {'serial': 0, 'logged_in': 1, 'cells': 14, 'cell_mv': '3700', 'balancer': 0, 'pre_load_mv': 0,
             'load_current': 0, 'unload_current': 0, 'temp_accu': '20', 'temp_charger': 0, 'temp_powerswitch': 0,
@@ -120,7 +120,7 @@ def main():
             print('%s %d' % (command, value), flush=True)
             if not args.silent:
                 time.sleep(0.005)
-                os.write(fd, reply)
+                send(fd, reply)
 
 
 if __name__ == '__main__':

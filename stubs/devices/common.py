@@ -1,7 +1,11 @@
 """Shared by the device stand-ins: CRC8 as the program computes it, the port, a values file."""
 import os
 import termios
+import time
 import tty
+
+BAUD_RATE = 115200  # the program's default for every link
+PIECE = 16  # bytes a UART's receive buffer hands on at a time
 
 
 def crc8(data):
@@ -22,6 +26,15 @@ def open_port(path):
     tty.setraw(fd)
     termios.tcflush(fd, termios.TCIOFLUSH)
     return fd
+
+
+def send(fd, data):
+    """Writes data as a serial line delivers it: in pieces of PIECE bytes, each once the line has
+    carried it (10 bits a byte at BAUD_RATE), so the program sees a telegram arrive in parts."""
+    for start in range(0, len(data), PIECE):
+        piece = data[start:start + PIECE]
+        time.sleep(len(piece) * 10 / BAUD_RATE)
+        os.write(fd, piece)
 
 
 def read_values(path, defaults):

@@ -14,7 +14,7 @@ import os
 import select
 import sys
 
-from common import crc8, open_port
+from common import crc8, open_port, send
 
 
 def answer(command, menu):
@@ -55,11 +55,11 @@ def main():
             if start < end and crc8(chunk[start:end]) == chunk[end]:
                 command = chunk[start:end].decode('ascii', 'replace')
                 print('command %r' % command, flush=True)
-                os.write(fd, answer(command, menu).encode('cp1252'))
+                send(fd, answer(command, menu).encode('cp1252'))
                 start = end + 1
         if start < len(chunk):
             print('CRC wrong: %r' % chunk[start:], flush=True)
-            os.write(fd, ('CRC error: %s\r\n' % chunk[start:-1].decode('ascii', 'replace')).encode('cp1252'))
+            send(fd, ('CRC error: %s\r\n' % chunk[start:-1].decode('ascii', 'replace')).encode('cp1252'))
 
 if __name__ == '__main__':
     sys.exit(main())

@@ -103,6 +103,8 @@ namespace CSharp.Tests
                 // A block is handed over after a pause; a NUL in it asks to clear the screen.
                 pair.Write("\0main menu\r\n");
                 Assert.True(got.Wait(3000));
+                // The next text comes a moment later, as a device's next answer does.
+                Thread.Sleep(100);
                 pair.Write("parameter 07 = 1500\r\n");
                 Assert.True(got.Wait(3000));
                 com.CloseComPort();
