@@ -113,9 +113,8 @@ namespace MotorController
 										// A sheet with only one parameter is not kept.
 										if (set.ParameterList.Count > 1)
 										{
-											// Add throws on a repeated key, which the outer catch
-											// reports as a read error.
-											this.ParameterDict.Add(table.TableName, set);
+											// A sheet read again replaces the set of the same name.
+											this.ParameterDict[table.TableName] = set;
 										}
 									}
 								}

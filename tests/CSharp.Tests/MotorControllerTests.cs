@@ -4,6 +4,7 @@ using Shared.Model;
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.IO.Compression;
 using System.Threading;
 using Xunit;
 
@@ -33,6 +34,33 @@ namespace CSharp.Tests
             Assert.Equal("\r", list[0].EndChar);
             Assert.Equal(10, list[0].WaitTime);
             Assert.Equal("12", list[1].Index);
+        }
+
+        [Fact]
+        public void LoadXls_FileLoadedAgainAfterEditingReplacesItsSet()
+        {
+            var errors = new List<string>();
+            var access = new DataAccess(errors.Add);
+            string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".xlsx");
+            File.Copy(DataFile("ParameterSets.xlsx"), file);
+            access.LoadXls(file);
+
+            // The file is edited: the first value of Set_Motor becomes 1600.
+            using (var zip = new ZipArchive(File.Open(file, FileMode.Open), ZipArchiveMode.Update))
+            {
+                ZipArchiveEntry sheet = zip.GetEntry("xl/worksheets/sheet1.xml");
+                string xml;
+                using (var reader = new StreamReader(sheet.Open()))
+                    xml = reader.ReadToEnd();
+                sheet.Delete();
+                using (var writer = new StreamWriter(zip.CreateEntry("xl/worksheets/sheet1.xml").Open()))
+                    writer.Write(xml.Replace("<t>1500</t>", "<t>1600</t>"));
+            }
+            access.LoadXls(file);
+            File.Delete(file);
+
+            Assert.Empty(errors);
+            Assert.Equal("1600", access.ParameterDict["Set_Motor"].ParameterList[0].Value);
         }
 
         [Fact]
