@@ -98,9 +98,10 @@ namespace AdiTrace
             else
             {
                 adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - motorRuntimeSetpoint);
-                intervall = adidata.Timestamp.Subtract(lastTimeStamp).Milliseconds;
+                intervall = (int)adidata.Timestamp.Subtract(lastTimeStamp).TotalMilliseconds;
                 adiChannelData.AddData.OutputCapacity = adidata.P07_McLinkVoltage* adidata.P08_BatteryCurrent* (intervall / 1000.0 /3600.0) + lastOutputCapacity;
                 lastOutputCapacity = adiChannelData.AddData.OutputCapacity;
+                lastTimeStamp = adidata.Timestamp;
             }
 
             deviceDataList.Add(adiChannelData);
@@ -126,9 +127,10 @@ namespace AdiTrace
             else
             {
                 adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - motorRuntimeSetpoint);
-                intervall = adidata.Timestamp.Subtract(lastTimeStamp).Milliseconds;
+                intervall = (int)adidata.Timestamp.Subtract(lastTimeStamp).TotalMilliseconds;
                 adiChannelData.AddData.OutputCapacity = adidata.P07_McLinkVoltage * adidata.P08_BatteryCurrent * (intervall / 1000.0 / 3600.0) + lastOutputCapacity;
                 lastOutputCapacity = adiChannelData.AddData.OutputCapacity;
+                lastTimeStamp = adidata.Timestamp;
             }
 
             deviceDataList.Add(adiChannelData);
@@ -159,7 +161,10 @@ namespace AdiTrace
             }
         }
 
-        public void Save(string filename)
+        /// <summary>
+        /// Returns false when the file cannot be written; the error goes to ShowError.
+        /// </summary>
+        public bool Save(string filename)
         {
             try
             {
@@ -172,10 +177,12 @@ namespace AdiTrace
 
                 }
             }
-            catch (IOException)
+            catch (Exception ex)
             {
+                ShowError(ex);
+                return false;
             }
-
+            return true;
         }
 
 
@@ -190,6 +197,8 @@ namespace AdiTrace
                     using (Stream stream = File.Open(filename, FileMode.Open))
                     {
                         BinaryFormatter bformatter = new BinaryFormatter();
+                        bformatter.Binder = new TraceBinder(typeof(List<AdiChannelData>), typeof(AdiChannelData), typeof(AdiData), typeof(AdiErrorByte),
+                            typeof(AdiStatusWord), typeof(AdditionalData), typeof(ControlData), typeof(AdiGpsData));
 
                         deviceDataList.Clear();
                         newArray = null;
@@ -225,9 +234,9 @@ namespace AdiTrace
                     writer.Write(sbCsv.ToString());
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
-
+                ShowError(ex);
             }
 
         }
@@ -1220,9 +1229,10 @@ object sender, RunWorkerCompletedEventArgs e)
             int tolerance;
             int totalTimeSpanMinusOffset;
 
-            for (int i = 1; i < rawData.Count - 1; i++)
+            // One step past the last row closes the last group like a change of second.
+            for (int i = 1; i <= rawData.Count; i++)
             {
-                currentTimer = rawData[i].AdiData.Timestamp;
+                currentTimer = i < rawData.Count ? rawData[i].AdiData.Timestamp : DateTime.MaxValue;
 
                 if (currentTimer == previousTimer)
                 {
@@ -1230,7 +1240,7 @@ object sender, RunWorkerCompletedEventArgs e)
                     continue;
                 }
 
-                previousTimer = rawData[i].AdiData.Timestamp;
+                previousTimer = currentTimer;
 
                 totalTimeSpan = intervallSum;
                 if (totalTimeSpan >= toleranceTime)
@@ -1251,7 +1261,7 @@ object sender, RunWorkerCompletedEventArgs e)
                     rawData[j].AdiData.Timestamp = rawData[j].AdiData.Timestamp.AddMilliseconds(totalTimeSpanMinusOffset);
                 }
 
-                intervallSum = rawData[i].AddData.Intervall;
+                intervallSum = i < rawData.Count ? rawData[i].AddData.Intervall : 0;
                 indexSetItem = i;
             }
 

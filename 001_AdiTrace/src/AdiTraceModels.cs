@@ -1,4 +1,6 @@
 using Shared.Model;
+using System;
+using System.Runtime.Serialization;
 
 namespace AdiTrace
 {
@@ -29,5 +31,27 @@ namespace AdiTrace
         public AdditionalData AddData;
         public ControlData CData;
         public AdiGpsData GpsData;
+    }
+
+    /// <summary>
+    /// Lets a trace file name only the types a trace is made of, and primitive values such as its
+    /// version number, so loading a file from elsewhere creates no object of any other type.
+    /// </summary>
+    public class TraceBinder : SerializationBinder
+    {
+        private readonly Type[] allowedTypes;
+
+        public TraceBinder(params Type[] allowedTypes)
+        {
+            this.allowedTypes = allowedTypes;
+        }
+
+        public override Type BindToType(string assemblyName, string typeName)
+        {
+            Type type = Type.GetType(typeName + ", " + assemblyName);
+            if (type == null || !type.IsPrimitive && Array.IndexOf(allowedTypes, type) < 0)
+                throw new SerializationException(typeName);
+            return type;
+        }
     }
 }

@@ -46,7 +46,10 @@ namespace BmsTrace
             }
         }
 
-        public void Save(string filename)
+        /// <summary>
+        /// Returns false when the file cannot be written; the error goes to ShowError.
+        /// </summary>
+        public bool Save(string filename)
         {
             try
             {
@@ -62,9 +65,12 @@ namespace BmsTrace
                     }
                 }
             }
-            catch (IOException)
+            catch (Exception ex)
             {
+                ShowError(ex);
+                return false;
             }
+            return true;
         }
 
         public void Load(string filename)
@@ -74,6 +80,7 @@ namespace BmsTrace
                 using (Stream stream = File.Open(filename, FileMode.Open))
                 {
                     BinaryFormatter bformatter = new BinaryFormatter();
+                    bformatter.Binder = new AdiTrace.TraceBinder(typeof(List<BmsData>), typeof(BmsData));
 
                     byte traceVersion_ = (byte)bformatter.Deserialize(stream);
                     if (traceVersion_ != traceVersion)

@@ -42,7 +42,7 @@ Public Class ADI_Com
     Public Property ComPort As String = "COM1"
     Public Property BaudRate As Integer = 115200
     Public Property DataBits As Integer = 8
-    Public Property StopBits As StopBits = IO.Ports.StopBits.None
+    Public Property StopBits As StopBits = IO.Ports.StopBits.One
     Public Property Parity As Parity = IO.Ports.Parity.None
     Public Property MaxComGapFault As UInteger = 10
     Public Property EnableControl As Boolean
@@ -138,6 +138,7 @@ Public Class ADI_Com
                 MessageBox.Show("Access to the com port was denied", "Open Com-Port", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             Debug.WriteLine(Now & vbTab & "Der Zugriff auf den Com-Port wurde verweigert" & vbTab & "Com-Port öffnen MC" & ex.Message)
+            TimeOutCom.Enabled = False
             ComActive = False
             Return False
         Catch ex As System.Exception
@@ -147,6 +148,7 @@ Public Class ADI_Com
                 MessageBox.Show("Error while opening com-port" & vbNewLine & ex.Message, "Open Com-Port", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             Debug.WriteLine(Now & vbTab & "Fehler beim Öffnen des Com-Ports" & vbTab & "Com-Port öffnen MC" & ex.Message)
+            TimeOutCom.Enabled = False
             ComActive = False
             Return False
         End Try

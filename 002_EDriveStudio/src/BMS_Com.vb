@@ -73,7 +73,7 @@ Public Class BMS_Com
     Public Property ComPort As String = "COM1"
     Public Property BaudRate As Integer = 115200
     Public Property DataBits As Integer = 8
-    Public Property StopBits As StopBits = StopBits.None
+    Public Property StopBits As StopBits = StopBits.One
     Public Property Parity As Parity = Parity.None
     ''' <summary>
     ''' Incomplete reply fragments tolerated per fast or slow read before the port is closed. The
@@ -242,11 +242,15 @@ Public Class BMS_Com
             myComPort.Close()
 
             TimeOutCom.Enabled = False
+            ' The first-contact timer starts afresh at the next open.
+            TimeOutFirstCom.Enabled = False
             iLoggedIn = False
 
             SerialOk = False
             iBusy = False
-            RequestQueue.Clear()
+            SyncLock RequestQueue
+                RequestQueue.Clear()
+            End SyncLock
 
             Try
                 myComPort.Dispose()
@@ -290,7 +294,9 @@ Public Class BMS_Com
         If iBusy Then
             'Den Befehl auf den Stack legen
             Dim SC As New StackCommand With {.Command = Command, .Value = ACT}
-            RequestQueue.Enqueue(SC)
+            SyncLock RequestQueue
+                RequestQueue.Enqueue(SC)
+            End SyncLock
             Debug.WriteLine("Command Enqueue to Queue - Command: " & Command.ToString & vbTab & "Value: " & ACT)
         Else
             ' CheckData reads the next reply according to this field, not the name the BMS echoes.
@@ -331,7 +337,9 @@ Public Class BMS_Com
 
                     iComReady = False
                     TimeOutCom.Enabled = True
-                    ByteList.Clear()
+                    SyncLock ByteList
+                        ByteList.Clear()
+                    End SyncLock
                     SetEvents()
 
 
@@ -381,23 +389,29 @@ Public Class BMS_Com
             ReDim ReadByte(ByteCount - 0)
 
             If ByteCount Then
-                For ExtractByte = 0 To ByteCount - 1
-                    If (myComPort.IsOpen) Then
-                        ByteList.Add(CByte(myComPort.ReadByte))
-                    Else
-                        ComPortOK = False
-                        Exit Sub
-                    End If
-                Next
+                ' ByteList and RequestQueue are also changed by the timeout on a pool thread and by
+                ' requests from the UI thread, so each access takes their lock.
+                SyncLock ByteList
+                    For ExtractByte = 0 To ByteCount - 1
+                        If (myComPort.IsOpen) Then
+                            ByteList.Add(CByte(myComPort.ReadByte))
+                        Else
+                            ComPortOK = False
+                            Exit Sub
+                        End If
+                    Next
+                End SyncLock
 
                 ' Bytes build up in ByteList across calls until a reply is handled; SendRequest
                 ' and ClearComPortGapCounter are what empty it. Once 32 or more bytes are present,
                 ' the whole build-up is copied and checked. A short reply is therefore checked
                 ' again, longer, on the next call.
                 If ByteList.Count >= 32 Then
-                    Dim CheckBytes(ByteList.Count - 1) As Byte
-                    ByteList.CopyTo(CheckBytes)
-                    Debug.WriteLine("Bytelist Count:" & ByteList.Count & vbTab & "CheckData")
+                    Dim CheckBytes() As Byte
+                    SyncLock ByteList
+                        CheckBytes = ByteList.ToArray()
+                    End SyncLock
+                    Debug.WriteLine("Bytelist Count:" & CheckBytes.Length & vbTab & "CheckData")
                     CheckData(CheckBytes)
                 End If
 
@@ -766,7 +780,9 @@ Public Class BMS_Com
     ''' TimeOutCom.
     ''' </summary>
     Private Sub ClearComPortGapCounter()
-        ByteList.Clear()
+        SyncLock ByteList
+            ByteList.Clear()
+        End SyncLock
         If ComGapFaultCounter > 0 Then
             Debug.WriteLine("ComGapFaultConter:" & ComGapFaultCounter.ToString)
         End If
@@ -821,8 +837,10 @@ Public Class BMS_Com
         If iBusy <> iOldBusy Then
             iOldBusy = iBusy
             If Not iBusy Then
-                If RequestQueue.Count <> 0 Then
-                    SC = RequestQueue.Dequeue
+                SyncLock RequestQueue
+                    If RequestQueue.Count <> 0 Then SC = RequestQueue.Dequeue
+                End SyncLock
+                If SC.Command <> Command.noCommand Then
                     ' Until the serial number has been read OK, dequeued commands other than
                     ' BMS_WR_SERNR are dropped, not put back.
                     If (SerialOk) Or (SC.Command = Command.BMS_WR_SERNR) Then
@@ -1100,14 +1118,15 @@ Public Class BMS_Com
 
     ''' <summary>
     ''' Same packing rule as ExtractFast. CheckData passes 15 with a 64-byte reply. Firmwareversion
-    ''' takes 9 bytes from offset 30.
+    ''' takes 10 bytes from offset 30, with the same one-byte shift as the numbers.
     ''' </summary>
     Public Sub ExtractSlow(ByVal RawBytes() As Byte, ByVal StartByte As Short)
 
         iData.Serialnumber = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 0)
 
         iData.C_Nenn = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 4)
-        iData.U_Nenn = [Shared].Helper.OwnConvert.ConvertToInt16(RawBytes, StartByte + 8)
+        ' Read without sign: a pack of more than 32.767 V sets the top bit.
+        iData.U_Nenn = [Shared].Helper.OwnConvert.ConvertToInt16(RawBytes, StartByte + 8) And &HFFFF
 
         iData.NrOfLoadCycles = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 10)
         iData.C_SumLoad = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 14)
@@ -1115,7 +1134,7 @@ Public Class BMS_Com
         iData.E_SumLoad = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 22)
         iData.E_SumUnload = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 26)
 
-        iData.Firmwareversion = [Shared].Helper.OwnConvert.ConvertToString(RawBytes, StartByte + 30, 9)
+        iData.Firmwareversion = [Shared].Helper.OwnConvert.ConvertToString(RawBytes, StartByte + 31, 9)
 
         iData.slow_spare_dint = [Shared].Helper.OwnConvert.ConvertToInt32(RawBytes, StartByte + 40)
         iData.slow_soh = [Shared].Helper.OwnConvert.ConvertToInt16(RawBytes, StartByte + 44)

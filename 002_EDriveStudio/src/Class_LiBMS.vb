@@ -298,7 +298,7 @@ Public Class BMS_Data
             Return ifast_spare_byte
         End Get
     End Property
-    Public ReadOnly Property ErrorDword As Short
+    Public ReadOnly Property ErrorDword As Int32
         Get
             Return iErrorDword
         End Get
@@ -447,21 +447,23 @@ Public Class BMS_Data
 
     ''' <summary>
     ''' Uses the same one-byte shift and packing as ExtractFast. The highest index read is
-    ''' RawBytes(StartByte + 47), so the array needs StartByte + 48 bytes.
+    ''' RawBytes(StartByte + 47), so the array needs StartByte + 48 bytes. Firmwareversion takes
+    ''' ten bytes from offset 30.
     ''' </summary>
     Public Sub ExtractSlow(ByVal RawBytes As Byte(), ByVal StartByte As Short)
         iSerialnumber = ConvertToInt32(RawBytes, StartByte + 0)
         iC_Nenn = ConvertToInt32(RawBytes, StartByte + 4)
-        iU_Nenn = ConvertToInt16(RawBytes, StartByte + 8)
+        ' Read without sign: a pack of more than 32.767 V sets the top bit.
+        iU_Nenn = ConvertToInt16(RawBytes, StartByte + 8) And &HFFFF
         iNrOfLoadCycles = ConvertToInt32(RawBytes, StartByte + 10)
         iC_SumLoad = ConvertToInt32(RawBytes, StartByte + 14)
         iC_SumUnload = ConvertToInt32(RawBytes, StartByte + 18)
         iE_SumLoad = ConvertToInt32(RawBytes, StartByte + 22)
         iE_SumUnload = ConvertToInt32(RawBytes, StartByte + 26)
-        ' ConvertToString reads inclusively from its own Start with no extra shift. This call
-        ' therefore covers RawBytes(StartByte + 30) to RawBytes(StartByte + 39), which is ten
-        ' bytes.
-        iFirmwareversion = ConvertToString(RawBytes, StartByte + 30, 9)
+        ' ConvertToString reads inclusively from its own Start with no extra shift, so the one-byte
+        ' shift is added here. This call covers RawBytes(StartByte + 31) to RawBytes(StartByte +
+        ' 40), which is ten bytes.
+        iFirmwareversion = ConvertToString(RawBytes, StartByte + 31, 9)
         islow_spare_dint = ConvertToInt32(RawBytes, StartByte + 40)
         islow_soh = ConvertToInt16(RawBytes, StartByte + 44)
         islow_spare_byte = ConvertToInt8(RawBytes, StartByte + 46)
@@ -537,15 +539,14 @@ Public Class BMS_Data
     ''' <summary>
     ''' Copies Input(Start) through Input(Start + Lenght) inclusive, which is Lenght + 1 bytes.
     ''' Every zero byte is dropped wherever it occurs, and the rest is decoded as Windows-1252. If
-    ''' no byte is non-zero, the initial one-element array is decoded, giving one NUL character.
+    ''' no byte is non-zero, the result is an empty string.
     ''' </summary>
     Private Shared Function ConvertToString(ByVal Input As Byte(), ByVal Start As Integer, ByVal Lenght As UInt16) As String
-        Dim ByteArray(0) As Byte
+        Dim ByteArray(-1) As Byte
         Dim array As Int16 = 0
         For i As Int16 = Start To Start + Lenght
             If Not Input(i) = 0 Then
-                ' Grows the buffer by one for each kept byte; the first kept byte reuses the
-                ' initial slot.
+                ' Grows the buffer by one for each kept byte.
                 ReDim Preserve ByteArray(array)
                 ByteArray(array) = Input(i)
                 array += 1

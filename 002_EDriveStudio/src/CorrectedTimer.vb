@@ -82,11 +82,13 @@ Public Class CorrectedTimer
 
         ' On schedule (second tick, t1 = 200), the next wait is 100 - 30 = 70 ms, landing at 300.
         ' If the counts differ, for example 330 ms on the second tick, a full extra Interval is
-        ' added: 100 + 70 = 170 ms.
+        ' added: 100 + 70 = 170 ms, and Counter moves on to the tick at 500, so later ticks are
+        ' on schedule again.
         If Counter * Interval = t1 Then
             newTick = CInt(Interval - CInt(dd1))
         Else
             newTick = CInt(Interval + (Interval - CInt(dd1)))
+            Counter = CInt(t1 / Interval) + 1
         End If
 
         T.Interval = newTick

@@ -826,7 +826,7 @@ Public Class MotorData
   Private iTemp_Motor As Integer
   Private iTemp_Steller As Integer
   Private iMotorstrom As Double
-  Private iBmsStatuswort As Integer
+  Private iBmsStatuswort As UInt32
   Private iEntnahmekapazitaetAH As Double
   Private iEntnahmekapazitaetWH As Double
   Private iBetriebsminuten As Integer
@@ -1157,6 +1157,8 @@ Public Class MotorDataControlByte
   Public Sub ExtractControlBits(ByVal ControlByte As Byte)
     Dim bits As Boolean() = BitsToBooleanArray(ControlByte)
 
+    iControlByte = ControlByte
+
     iBit_00_Freigabe = bits(0)
     iBit_01_Fernsteuerung = bits(1)
     iBit_02_TasteGruen = bits(2)
@@ -1249,6 +1251,8 @@ Public Class MotorDataErrorByte
   ''' </summary>
   Public Sub ExtractErrorBits(ByVal ErrorByte As Byte)
     Dim bits As Boolean() = BitsToBooleanArray(ErrorByte)
+
+    iErrorByte = ErrorByte
 
     iBit_00_Unterspannung = bits(0)
     iBit_01_Uebertemp_Steller = bits(1)

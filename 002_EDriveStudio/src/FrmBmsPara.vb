@@ -55,6 +55,7 @@ Public Class FrmBmsPara
                     Me.Parameter.Para(Me.DGV_BMS.CurrentRow.Index).EditValue = CDbl(DlgEditValue.TbValue.Text.Replace(".", ",")) / Parameter.Para(Me.DGV_BMS.CurrentRow.Index).ViewScale
                 End If
             End If
+            DlgEditValue.Dispose()
 
         End If
     End Sub

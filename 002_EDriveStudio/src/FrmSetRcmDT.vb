@@ -33,6 +33,8 @@ Public Class FrmSetRcmDT
             TbRmcDate.Enabled = False
             TbRcmTime.Enabled = False
             RcmDT = Now
+            ' The PC time is always valid, whatever the boxes held.
+            BtnSet.Enabled = True
 
         Else
             TbRmcDate.Enabled = True

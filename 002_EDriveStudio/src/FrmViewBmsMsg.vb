@@ -3,7 +3,7 @@ Public Class FrmViewBmsMsg
         Dim Line As String
         Dim Lines() As String
         Line = TbMsg.Text
-        Line.Trim()
+        Line = Line.Trim()
 
         Lines = Line.Split(vbLf)
 

@@ -59,7 +59,7 @@ Partial Public Class MainWindow
             SerialMonitor.TimeOutRecievedText = 250
 
         Else
-            serialSendInProgress = False
+            ' The flag stays set until the send has returned, so no second send starts meanwhile.
             sendSerialData.Abort = True
         End If
         tbSendCommand.Focus()
@@ -75,7 +75,9 @@ Partial Public Class MainWindow
             ' Stays disabled until SaveAsCsv returns, so a second save cannot start while this one
             ' is writing.
             btnSave.Enabled = False
-            Await Task.Run(Sub() serialDataAccess.SaveAsCsv(tbSerialOutput.Text, saveFileDialog.FileName))
+            ' The text is read here on the UI thread; the worker only writes it.
+            Dim text As String = tbSerialOutput.Text
+            Await Task.Run(Sub() serialDataAccess.SaveAsCsv(text, saveFileDialog.FileName))
             btnSave.Enabled = True
         End If
 

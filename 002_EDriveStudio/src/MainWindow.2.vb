@@ -362,8 +362,9 @@ Partial Public Class MainWindow
             SerialComSettings.Parity = System.Enum.Parse(paritaet.GetType(), OptionsFrm.cbParitaet.SelectedItem.ToString())
 
             ' Parsing uses the same CurrentCulture as kt.ToString() above, so an unedited value
-            ' reads back unchanged. If the text does not parse, TryParse sets kt to 0.
-            Double.TryParse(OptionsFrm.tbAdiKt.Text, kt)
+            ' reads back unchanged. A text that does not parse keeps the old kt.
+            Dim ktEntered As Double
+            If Double.TryParse(OptionsFrm.tbAdiKt.Text, ktEntered) Then kt = ktEntered
 
             DualChannel = OptionsFrm.cbDualChannel.Checked
 
@@ -382,13 +383,14 @@ Partial Public Class MainWindow
 
             SetDualMode(DualChannel)
             UpdateControls()
+
+            BmsFastIntervall = OptionsFrm.nudBmsFastIntervall.Value
+            BmsSlowRate = OptionsFrm.nudBmsFastSlow.Value
+            BCom.FastRequestIntervall = BmsFastIntervall
+            BCom.FastToSlowRate = BmsSlowRate
         End If
 
-        BmsFastIntervall = OptionsFrm.nudBmsFastIntervall.Value
-        BmsSlowRate = OptionsFrm.nudBmsFastSlow.Value
-        BCom.FastRequestIntervall = BmsFastIntervall
-        BCom.FastToSlowRate = BmsSlowRate
-
+        OptionsFrm.Dispose()
         OptionsFrm = Nothing
 
 
@@ -547,7 +549,8 @@ Partial Public Class MainWindow
         FrmLicenseInfo.lblType.Text = Lic.Type
         FrmLicenseInfo.lblInfo.Text = Lic.ErrorTxt
         ' Each attribute is listed as "key - value"; when there are no attributes the list box is
-        ' left as it is.
+        ' left empty.
+        FrmLicenseInfo.lbAttributes.Items.Clear()
         If Lic.Attributes IsNot Nothing Then
             For Each s As String In Lic.Attributes.Keys
                 FrmLicenseInfo.lbAttributes.Items.Add(s & " - " & Lic.Attributes(s))

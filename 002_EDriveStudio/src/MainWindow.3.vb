@@ -124,13 +124,13 @@ Partial Public Class MainWindow
                 AdiData2 = AdiTraceDatas(1).AdiData
                 AddData2 = AdiTraceDatas(1).AddData
                 AdiGpsData2 = AdiTraceDatas(1).GpsData
-                CData = AdiTraceDatas(1).CData
+                CData2 = AdiTraceDatas(1).CData
                 CurrentTraceTimeStamp2 = AdiTraceDatas(1).AdiData.Timestamp
             Else
                 AdiData2 = New AdiData
                 AddData2 = New AdditionalData
                 AdiGpsData2 = New AdiGpsData
-                CData = New ControlData
+                CData2 = New ControlData
                 CurrentTraceTimeStamp2 = Nothing
             End If
 
@@ -279,8 +279,8 @@ Partial Public Class MainWindow
         ' Fix truncates toward zero, so partial minutes and seconds carry into the next field
         ' instead of rounding up.
         min = CInt(Fix(Value / 60000))
-        sek = CInt(Fix((Value - (min * 60000)) / AdiDurationMax))
-        hundertstelsek = CInt(Fix((Value - ((min * 60000) + (sek * AdiSetpointMax))) / 100))
+        sek = CInt(Fix((Value - (min * 60000)) / 1000))
+        hundertstelsek = CInt(Fix((Value - ((min * 60000) + (sek * 1000))) / 100))
 
         Dim TimeString As String
 
@@ -480,7 +480,7 @@ Partial Public Class MainWindow
             RecordingInterval = My.Settings.RecordingInterval
         Else
             ' Without a stored recording interval, 250 is used.
-            RecordingInterval = TimeOutRecievedTextMenu
+            RecordingInterval = 250
         End If
 
         ' Read Adi settings

@@ -93,8 +93,9 @@ Partial Public Class MainWindow
                 Select Case answer
                     Case Windows.Forms.DialogResult.Yes
                         ' If the save dialog is confirmed, TraceSaved becomes True, so a rerun of
-                        ' Close skips this prompt.
+                        ' Close skips this prompt. A cancelled or failed save keeps the form open.
                         Speichern()
+                        If Not TraceSaved Then e.Cancel = True
                     Case Windows.Forms.DialogResult.No
                         If Not AdiCom.ComActive Then
                             e.Cancel = False
@@ -108,6 +109,8 @@ Partial Public Class MainWindow
         Else
             e.Cancel = False
         End If
+        ' A form that stays open keeps its ports and its pipe connection.
+        If e.Cancel Then Exit Sub
 
         ' Closing is deferred while the BMS port is open. The close is cancelled, the port is shut
         ' on a separate thread, and the ComClosed handler calls Close again once it is done. By
@@ -577,9 +580,8 @@ Partial Public Class MainWindow
             ' dialog. The window title shows whichever was set last.
             FD.FileName = SavedTraceName
 
-            If FD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                AdiTraceData.Save(FD.FileName)
-
+            ' A save that fails leaves the trace unsaved; AdiTraceData shows the error.
+            If FD.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso AdiTraceData.Save(FD.FileName) Then
                 SavedTraceName = FD.FileName
                 TraceSaved = True
                 TraceExists = True
@@ -592,9 +594,7 @@ Partial Public Class MainWindow
             FD.AddExtension = True
             FD.FileName = SavedTraceName
 
-            If FD.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                BmsTraceData.Save(FD.FileName)
-
+            If FD.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso BmsTraceData.Save(FD.FileName) Then
                 SavedTraceName = FD.FileName
                 TraceSaved = True
                 TraceExists = True

@@ -577,7 +577,6 @@ Partial Public Class MainWindow
     ' that is closing.
     If AppCloseRequestBCom = False Then
       Me.Invoke(MyDelegate)
-      ResetBmsView()
     End If
   End Sub
 

@@ -421,7 +421,6 @@ Partial Public Class MainWindow
         ' While an application close is pending, the view is left untouched.
         If AppCloseRequestAdiCom = False Then
             Me.Invoke(d)
-            ResetAdiView()
         End If
     End Sub
 

@@ -348,7 +348,7 @@ Partial Public Class MainWindow
 
         ' The window walks backwards over EffFilter samples ending at traceIndex. Example:
         ' traceIndex 10 and EffFilter 4 visit 10, 9, 8, 7. With EffFilter 0 the loop never runs
-        ' and the result is all zeros.
+        ' and the result is all zeros. Positions before the start of the trace add zeros.
         For i = traceIndex To traceIndex - (VisSettings.EffFilter - 1) Step -1
             If i >= 0 Then
                 _cData = AdiTraceData.GetData(i)
@@ -364,10 +364,10 @@ Partial Public Class MainWindow
                     mdata.PowerFactor = 0.0
                     mdata.MEPP = 0.0
                 End If
+                sumEfficiency += +mdata.Efficiency
+                sumPowerFactor += +mdata.PowerFactor
+                sumMepp += +mdata.MEPP
             End If
-            sumEfficiency += +mdata.Efficiency
-            sumPowerFactor += +mdata.PowerFactor
-            sumMepp += +mdata.MEPP
         Next
 
         efffilter = CType(VisSettings.EffFilter, Double)

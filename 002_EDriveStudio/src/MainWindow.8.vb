@@ -324,6 +324,9 @@ Partial Public Class MainWindow
         Dim headerBrush As New SolidBrush(Color.Gray)
         Dim rect As New Rectangle(e.RowBounds.Left, e.RowBounds.Top, grid.RowHeadersWidth, e.RowBounds.Height)
         e.Graphics.DrawString(rowNumber, centerFormat, headerBrush, rect, format)
+        centerFormat.Dispose()
+        format.Dispose()
+        headerBrush.Dispose()
     End Sub
 
 

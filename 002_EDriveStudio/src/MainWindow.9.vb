@@ -405,8 +405,8 @@ Partial Public Class MainWindow
             IoErrorHandler(ex, SaveAdiSequenceDataFileName)
             Exit Sub
         Finally
-            swAdiCSV.Close()
-            swAdiCSV.Dispose()
+            swAdiCSV?.Close()
+            swAdiCSV?.Dispose()
         End Try
     End Sub
 
@@ -441,6 +441,7 @@ Partial Public Class MainWindow
             sr.Close()
         Catch ex As Exception
             IoErrorHandler(ex, LoadAdiSequenceDataFileName)
+            e.Cancel = True
             Exit Sub
         End Try
         crlf(0) = vbCr
@@ -467,14 +468,17 @@ Partial Public Class MainWindow
             Next
         Else
             MessageBox.Show("File: " & LoadAdiSequenceDataFileName & " not readable", "MotorControler SequenceData", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            e.Cancel = True
         End If
     End Sub
 
     ''' <summary>
-    ''' This runs on the UI thread, so the grid is filled here rather than in DoWork.
+    ''' This runs on the UI thread, so the grid is filled here rather than in DoWork. A file that
+    ''' was not loaded (DoWork cancelled) leaves the grid as it is.
     ''' </summary>
     Private Sub bwLoadAdiSequenceData_Completed(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoadAdiSequenceData.RunWorkerCompleted
         Dim rows, DataArrayIndex As Integer
+        If e.Cancelled Then Exit Sub
         DgvAdi.Rows.Clear()
         If AdiSequenceData.Count > 0 Then
             ' Count / 7 is floating division, but it is always whole because entries arrive in
@@ -535,8 +539,8 @@ Partial Public Class MainWindow
 #Region "Common"
 
     ''' <summary>
-    ''' Only these two exception types produce a message, matched by exact type. Derived or other
-    ''' exceptions show nothing.
+    ''' These two exception types, matched by exact type, get their own message. Any other error,
+    ''' such as a trace file that cannot be written, shows its own text.
     ''' </summary>
     Public Sub ShowError(ByVal ex As Exception)
         If Not LanguageUS Then
@@ -555,6 +559,9 @@ Partial Public Class MainWindow
             If ex.GetType() Is GetType(Helper.TraceVersionUnsupportedException) Then
                 MessageBox.Show("The Version of the Tracefile" & vbCrLf & ex.Message & vbCrLf & "is unsupported!")
             End If
+        End If
+        If ex.GetType() IsNot GetType(Helper.TracefileNotReadableExceptionException) AndAlso ex.GetType() IsNot GetType(Helper.TraceVersionUnsupportedException) Then
+            MessageBox.Show(ex.Message, "Trace", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub
 

@@ -99,6 +99,7 @@ Partial Public Class MainWindow
 
 	Private AdiViewInProgress As Boolean
 	Private CData As ControlData
+	Private CData2 As ControlData
 
 	'Adi Control:
 	Private AdiSequenceActive As Boolean

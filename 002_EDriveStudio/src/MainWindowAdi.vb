@@ -122,11 +122,11 @@ Partial Public Class MainWindow
     Private Sub HilfeAnzeigenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HilfeAnzeigenToolStripMenuItem.Click
 
         Try
-            ' The relative path resolves against the current working directory. Any failure to
-            ' open the file is ignored without a message.
+            ' The relative path resolves against the current working directory. A failure to open
+            ' the file is shown.
             Process.Start(".\EDriveStudioHelp.pdf")
         Catch ex As Exception
-
+            IoErrorHandler(ex, ".\EDriveStudioHelp.pdf")
         End Try
     End Sub
 

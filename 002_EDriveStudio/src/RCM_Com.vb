@@ -156,16 +156,14 @@ Public Class RCM_Com
 
             myComPort.Open()
 
-            ' RequestedCommand must be set before the write, because the reply can arrive as soon
-            ' as the line is out and the handler dispatches on this field.
+            ' RequestedCommand and the re-read requests must be set before the write, because the
+            ' reply can arrive as soon as the line is out and the handler dispatches on them.
+            ' SendRequest sets iBusy before SetEvents runs, so showall does not start yet. When the
+            ' "$" answer to "cm" arrives, SetEvents sends showall, then showdefault.
             RequestedCommand = "cm"
-            SendRequest("cm")
-
-            ' Set after the send, while SendRequest has left iBusy True, so SetEvents cannot start
-            ' showall yet. When the "$" answer to "cm" arrives, SetEvents sends showall, then
-            ' showdefault.
             ShowAllRequest = True
             ShowDefaultRequest = True
+            SendRequest("cm")
 
             Return True
         Catch ex As Exception
@@ -336,8 +334,8 @@ Public Class RCM_Com
     ''' </summary>
     Public Sub Reset()
         RequestedCommand = "rs"
-        SendRequest("rs")
         ShowAllRequest = True
+        SendRequest("rs")
     End Sub
     ''' <summary>
     ''' Prüfen ob der Com-Port noch erreichbar ist.
@@ -352,108 +350,107 @@ Public Class RCM_Com
     ''' </summary>
     Public Sub SetInterval(ByVal Value As Integer)
         RequestedCommand = "A"
-        SendRequest("A" & Value.ToString)
-        ' Set after the send, so the re-read starts only after the module's "$" acknowledgment
-        ' clears iBusy.
+        ' Set before the send, so the acknowledgment finds it even when it comes at once; the
+        ' re-read starts only after the module's "$" acknowledgment clears iBusy.
         ShowAllRequest = True
+        SendRequest("A" & Value.ToString)
     End Sub
     Public Sub SetFiltShift1(Value As Integer)
         RequestedCommand = "B"
-        SendRequest("B" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("B" & Value.ToString)
     End Sub
     Public Sub SetFiltShift2(Value As Integer)
         RequestedCommand = "C"
-        SendRequest("C" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("C" & Value.ToString)
     End Sub
     Public Sub SetFiltShift3(Value As Integer)
         RequestedCommand = "D"
-        SendRequest("D" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("D" & Value.ToString)
     End Sub
     Public Sub SetVarioFifoSize(Value As Integer)
         RequestedCommand = "E"
-        SendRequest("E" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("E" & Value.ToString)
     End Sub
     Public Sub SetMaxClimbRate(Value As Double)
         RequestedCommand = "F"
+        ShowAllRequest = True
         ' The module takes the climb rate in tenths, so 1.5 is sent as "F15". CInt rounds halves
         ' to even: 0.25 becomes 2.
         SendRequest("F" & CInt(Value * 10))
-        ShowAllRequest = True
     End Sub
     Public Sub SetKpClimbing(Value As Integer)
         RequestedCommand = "G"
-        SendRequest("G" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("G" & Value.ToString)
     End Sub
     Public Sub SetTnClimbing(Value As Integer)
         RequestedCommand = "H"
-        SendRequest("H" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("H" & Value.ToString)
     End Sub
     Public Sub SetKpLevelflight(Value As Integer)
         RequestedCommand = "I"
-        SendRequest("I" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("I" & Value.ToString)
     End Sub
     Public Sub SetTnLevelflight(Value As Integer)
         RequestedCommand = "J"
-        SendRequest("J" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("J" & Value.ToString)
     End Sub
     Public Sub SetKpAttackangle(Value As Integer)
         RequestedCommand = "K"
-        SendRequest("K" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("K" & Value.ToString)
     End Sub
     Public Sub SetReserve1(Value As Integer)
         RequestedCommand = "L"
-        SendRequest("L" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("L" & Value.ToString)
     End Sub
     Public Sub SetReserve2(Value As Integer)
         RequestedCommand = "M"
-        SendRequest("M" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("M" & Value.ToString)
     End Sub
     Public Sub SetReserve3(Value As Integer)
         RequestedCommand = "N"
-        SendRequest("N" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("N" & Value.ToString)
     End Sub
     Public Sub SetReserve4(Value As Integer)
         RequestedCommand = "O"
-        SendRequest("O" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("O" & Value.ToString)
     End Sub
     Public Sub SetReserve5(Value As Integer)
         RequestedCommand = "P"
-        SendRequest("P" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("P" & Value.ToString)
     End Sub
     Public Sub SetReserve6(Value As Integer)
         RequestedCommand = "Q"
-        SendRequest("Q" & Value.ToString)
         ShowAllRequest = True
+        SendRequest("Q" & Value.ToString)
     End Sub
     Public Sub SetRTC_Time(Value As DateTime)
         Dim RTCTimeStamp As String
-        ' Value.ToString uses the current culture. With a "dd.MM.yyyy HH:mm:ss" layout, stripping
-        ' ":", "." and spaces gives ddMMyyyyHHmmss (14 digits). Remove(4, 2) then drops the first
-        ' two year digits, leaving ddMMyyHHmmss, the same layout the "z" reply is parsed with.
-        ' Other culture layouts produce a different string.
-        RTCTimeStamp = Value.ToString
+        ' The "dd.MM.yyyy HH:mm:ss" layout is fixed, whatever the culture. Stripping ":", "." and
+        ' spaces gives ddMMyyyyHHmmss (14 digits). Remove(4, 2) then drops the first two year
+        ' digits, leaving ddMMyyHHmmss, the same layout the "z" reply is parsed with.
+        RTCTimeStamp = Value.ToString("dd.MM.yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
         RTCTimeStamp = RTCTimeStamp.Replace(":", "")
         RTCTimeStamp = RTCTimeStamp.Replace(".", "")
         RTCTimeStamp = RTCTimeStamp.Replace(" ", "")
         RTCTimeStamp = RTCTimeStamp.Remove(4, 2)
 
         RequestedCommand = "Z"
-        SendRequest("Z" & RTCTimeStamp)
         ShowAllRequest = True
+        SendRequest("Z" & RTCTimeStamp)
     End Sub
     ''' <summary>
     ''' Datenabfrage oder Senden 
@@ -465,17 +462,19 @@ Public Class RCM_Com
         If myComPort.IsOpen Then
             Try
                 Debug.WriteLine(Now & vbTab & ">Command: " & Command)
+                ' Busy is set before the write, so a reply that comes at once clears it and it
+                ' stays cleared.
+                iBusy = True
+                iComReady = False
                 ' WriteLine appends the port's NewLine after the carriage return, so each command
                 ' ends with CR followed by NewLine.
                 myComPort.WriteLine(Command & vbCr)
-                ' Busy is set only after the write succeeded.
-                iBusy = True
-                iComReady = False
                 SetEvents()
             Catch ex As Exception
                 ' A failed write marks the port as not OK, which stops SetEvents from sending
-                ' queued requests, and raises ComPortFault for the owner.
+                ' queued requests, and raises ComPortFault for the owner. Nothing is outstanding.
                 ComPortOK = False
+                iBusy = False
                 Try
                     myComPort.Dispose()
                 Catch ex2 As Exception
@@ -504,14 +503,16 @@ Public Class RCM_Com
 
         If myComPort.IsOpen Then
             Debug.WriteLine(Now & vbTab & "<Data requested RCM")
-            ' Reads whole lines until the input buffer is empty. ReadLine blocks until a line end
-            ' arrives, and lines that arrive after the buffer ran empty come in a later
-            ' DataReceived call. RCMAnswer holds at most 201 lines per call.
+            ' Reads whole lines until the input buffer is empty; for showall and showdefault it
+            ' reads on until all 17 lines are in, even when the buffer runs empty between them.
+            ' ReadLine blocks until a line end arrives, and other lines that arrive after the
+            ' buffer ran empty come in a later DataReceived call. RCMAnswer holds at most 201 lines
+            ' per call.
             Do
                 RCMAnswer(X) = myComPort.ReadLine
                 Debug.WriteLine(Now & vbTab & "<" & vbTab & RCMAnswer(X))
                 X += 1
-            Loop Until myComPort.BytesToRead <= 0
+            Loop Until myComPort.BytesToRead <= 0 AndAlso Not ((RequestedCommand = "showall" OrElse RequestedCommand = "showdefault") AndAlso X < 17)
 
             NoOfLines = X
 

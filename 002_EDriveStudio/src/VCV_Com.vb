@@ -36,7 +36,7 @@ Public Class VCV_Com
        
         iBaudRate = 115200
         iDataBits = 8
-        iStopBits = IO.Ports.StopBits.None
+        iStopBits = IO.Ports.StopBits.One
         iParity = IO.Ports.Parity.None
         iPaketlaenge = 103
         iRequestInterval = 100
@@ -121,6 +121,14 @@ Public Class VCV_Com
             Windows.Forms.MessageBox.Show("Prüfung der Adressen fehlt noch!")
             iAdressListe = value
             AnzahlAdressen = iAdressListe.Count
+            ' Counters and toggle indices follow the new addresses, as in the constructor.
+            ZCom = New Dictionary(Of Byte, ComCounter)
+            iToggleAdrList = New Dictionary(Of Integer, Byte)
+            For Each Key As Byte In iAdressListe.Keys
+                ZCom.Add(Key, New ComCounter)
+                iToggleAdrList.Add(iToggleAdrList.Count, Key)
+            Next
+            AdressCounterToggle = 1
         End Set
     End Property
 

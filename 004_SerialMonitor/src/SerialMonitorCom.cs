@@ -98,6 +98,8 @@ namespace SerialMonitor
       }
       catch (Exception Exc)
       {
+        // A port that opened before the failure is closed again.
+        CloseComPort();
         if (Exc is UnauthorizedAccessException)
         {
           showError.Invoke(string.Format("Access to the com port '{0}' was denied", ComSetting.ComPort));
@@ -234,43 +236,51 @@ namespace SerialMonitor
     private void DataReceivedHandler(object sender, SerialDataReceivedEventArgs e)
     {
       SerialPort com = (SerialPort)sender;
-      // Each chunk of data stops the pause timer, and it is restarted after the append, so the
-      // text is handed over only after TimeOutRecievedText milliseconds with no new data (250 ms
-      // by default).
-      recievedEndTimer.Interval = TimeOutRecievedText;
-      recievedEndTimer.Enabled = false;
-      try
+      // The collected text is shared with the timer thread that hands it over, so both take its
+      // lock: text that arrives while a block is handed over waits and goes into the next one.
+      lock (recievedTextString)
       {
-        recievedText = com.ReadExisting();
-        // The clear-screen flag stays set for the whole collected block and is reset only after
-        // that block has been handed to the caller.
-        if (recievedText.Contains("\0"))
+        // Each chunk of data stops the pause timer, and it is restarted after the append, so the
+        // text is handed over only after TimeOutRecievedText milliseconds with no new data (250
+        // ms by default).
+        recievedEndTimer.Interval = TimeOutRecievedText;
+        recievedEndTimer.Enabled = false;
+        try
         {
-          sendWithClearScreen = true;
+          recievedText = com.ReadExisting();
+          // The clear-screen flag stays set for the whole collected block and is reset only
+          // after that block has been handed to the caller.
+          if (recievedText.Contains("\0"))
+          {
+            sendWithClearScreen = true;
+          }
+
+          recievedTextString.Append(recievedText.Replace("\0", ""));
+        }
+        catch (System.IO.IOException)
+        {
+          // The timer was already stopped above, so when a read fails the text collected so far
+          // is not handed over until more data arrives.
+          return;
         }
 
-        recievedTextString.Append(recievedText.Replace("\0", ""));
+        recievedEndTimer.Interval = TimeOutRecievedText;
+        recievedEndTimer.Enabled = true;
       }
-      catch (System.IO.IOException)
-      {
-        // The timer was already stopped above, so when a read fails the text collected so far is
-        // not handed over until more data arrives.
-        return;
-      }
-
-      recievedEndTimer.Interval = TimeOutRecievedText;
-      recievedEndTimer.Enabled = true;
     }
 
     private void RecievedEnd_Elapsed(object sender, ElapsedEventArgs e)
     {
       // This runs on a timer thread, so the callback is invoked off the thread that opened the
       // port.
-      recievedString(recievedTextString.ToString(), sendWithClearScreen);
-      recievedTextString.Clear();
-      recievedEndTimer.Interval = TimeOutRecievedText;
-      recievedEndTimer.Enabled = false;
-      sendWithClearScreen = false;
+      lock (recievedTextString)
+      {
+        recievedString(recievedTextString.ToString(), sendWithClearScreen);
+        recievedTextString.Clear();
+        recievedEndTimer.Interval = TimeOutRecievedText;
+        recievedEndTimer.Enabled = false;
+        sendWithClearScreen = false;
+      }
     }
 
     /// <summary>

@@ -164,12 +164,15 @@ namespace MotorController
 
 			try
 			{
-				StreamWriter writer = new StreamWriter(filepath, false, Encoding.UTF8);
-				writer.Write(sb.ToString());
-				writer.Close();
+				using (StreamWriter writer = new StreamWriter(filepath, false, Encoding.UTF8))
+				{
+					writer.Write(sb.ToString());
+				}
 			}
 			catch (Exception)
 			{
+				string message = string.Format("Error while writing the file: {0}", filepath);
+				this.showError(message);
 			}
 		}
 	}

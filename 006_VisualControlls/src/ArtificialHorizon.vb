@@ -78,6 +78,7 @@ Public Class ArtificialHorizon
         MyBase.OnPaint(e)
 
         Schriftgroesse = 5 + (Me.Size.Width / 75)
+        TextFont?.Dispose()
         TextFont = New Font("Arial", Schriftgroesse)
 
         Dim Himmelsfarbe, Erdfarbe, Skalenfarbe As Color
@@ -141,8 +142,10 @@ Public Class ArtificialHorizon
         HimmelsPfad.AddArc(ZeichenbereichAH, 180 - RB - ArcWinkel, 180 + (2 * ArcWinkel))
         HimmelsPfad.CloseFigure()
 
-        g.FillPath(New SolidBrush(Erdfarbe), ErdPfad)
-        g.FillPath(New SolidBrush(Himmelsfarbe), HimmelsPfad)
+        Dim ErdPinsel As New SolidBrush(Erdfarbe)
+        Dim HimmelsPinsel As New SolidBrush(Himmelsfarbe)
+        g.FillPath(ErdPinsel, ErdPfad)
+        g.FillPath(HimmelsPinsel, HimmelsPfad)
 
         Dim myPen As Pen = New Pen(Skalenfarbe, 1)
         Dim ErdPen As Pen = New Pen(Erdfarbe, Rahmenbreite)
@@ -166,14 +169,16 @@ Public Class ArtificialHorizon
         ' The horizon line uses Width / 2 as its y, which relies on the control being square.
         g.DrawLine(DashWaagerechte, 0, CSng(Me.Size.Width / 2), (Me.Size.Width), CSng(Me.Size.Width / 2))
         ' Drawn after the fills, so the scales and value boxes lie on top.
-        Call DrawScaleFrame(g, 15, New Pen(Skalenfarbe))
-        Call DrawScale(g, 15, New Pen(Skalenfarbe))
+        Call DrawScaleFrame(g, 15, myPen)
+        Call DrawScale(g, 15, myPen)
         Call DrawCurrentAngle(g)
 
         Dim GradZiffer As SizeF
         GradZiffer = g.MeasureString("[°]".ToString, TextFont, Me.Size)
-        g.DrawString("[°]", TextFont, New SolidBrush(Erdfarbe), 0, Me.Width - GradZiffer.Width - 1)
+        g.DrawString("[°]", TextFont, ErdPinsel, 0, Me.Width - GradZiffer.Width - 1)
 
+        ErdPinsel.Dispose()
+        HimmelsPinsel.Dispose()
         ErdPfad.Dispose()
         HimmelsPfad.Dispose()
         DashWaagerechte.Dispose()
@@ -296,6 +301,7 @@ Public Class ArtificialHorizon
             '(-My True,+WL) Numerische Anzeige
             g.DrawString("-" + DegreeValue.ToString, TextFont, Brushes.LightGray, BezugRechtsX, PosTextY3)
         Next
+        TextFont.Dispose()
     End Sub
 
     Private Sub DrawCurrentAngle(ByVal g As Graphics)

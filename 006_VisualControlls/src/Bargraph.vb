@@ -32,9 +32,10 @@ Public Class Bargraph
         End Get
         Set(ByVal Wert As Single)
             ' The raw value is kept for the text. An out-of-range value still shows as a number,
-            ' while the bar stops at the limit.
-            iValueDisplay = Wert
-            If Wert <> iValue Then
+            ' while the bar stops at the limit. A new raw value repaints even when the clamped bar
+            ' stays the same.
+            If Wert <> iValueDisplay Then
+                iValueDisplay = Wert
                 ' Clamping keeps iValue inside minValue..maxValue, so the percentage computed in
                 ' OnPaint stays between 0 and 100.
                 If Wert > imaxValue Then
@@ -127,13 +128,15 @@ Public Class Bargraph
 
             Dim HilfsPos = CDbl(Me.Width / 100)
             Dim Bezugsposition As Integer
-            ' With Width 100, minValue -50 and maxValue 50: 100 / 100 * 50 = 50, so the reference
-            ' sits at x = 50.
-            Bezugsposition = Me.Width - CInt(HilfsPos * Math.Round(100 / (Me.imaxValue - Me.iminValue) * -Me.iminValue))
+            ' The zero position is the negative part's share of the width from the left: with Width
+            ' 100, minValue -20 and maxValue 80 it is 100 / 100 * 20 = 20, so the reference sits at
+            ' x = 20.
+            Bezugsposition = CInt(HilfsPos * Math.Round(100 / (Me.imaxValue - Me.iminValue) * -Me.iminValue))
             PosX = Bezugsposition
             ' Dividing by the limit of the same sign keeps the percentage positive. For -25 with
-            ' minValue -50 it is 100 / -50 * -25 = 50.
-            If Me.iValue < 0 Then
+            ' minValue -50 it is 100 / -50 * -25 = 50. Zero takes the negative limit, which is
+            ' never 0 here, while maxValue may be.
+            If Me.iValue <= 0 Then
                 ValueToDisplay = (100 / Me.iminValue * Me.iValue)
             Else
                 ValueToDisplay = (100 / Me.imaxValue * Me.iValue)

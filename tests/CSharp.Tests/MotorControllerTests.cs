@@ -77,10 +77,16 @@ namespace CSharp.Tests
         public void SaveAsCsv_EndsEachLineWithSeparator()
         {
             string file = Path.GetTempFileName();
-            new DataAccess(_ => { }).SaveAsCsv("a\r\n\r\nb", file);
+            var errors = new List<string>();
+            var access = new DataAccess(errors.Add);
+            access.SaveAsCsv("a\r\n\r\nb", file);
 
             Assert.Equal(new[] { "a;", "b;" }, File.ReadAllLines(file));
             File.Delete(file);
+            // A file that cannot be written is reported.
+            string missingFolder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString(), "out.csv");
+            access.SaveAsCsv("a", missingFolder);
+            Assert.Contains(missingFolder, Assert.Single(errors));
         }
     }
 

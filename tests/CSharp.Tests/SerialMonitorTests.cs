@@ -89,7 +89,13 @@ namespace CSharp.Tests
                 var received = new List<Tuple<string, bool>>();
                 var errors = new List<string>();
                 var got = new SemaphoreSlim(0);
-                var com = new SerialMonitorCom(errors.Add, (text, clear) => { lock (received) received.Add(Tuple.Create(text, clear)); got.Release(); })
+                // The first block's handler takes a while, as a busy window does.
+                var com = new SerialMonitorCom(errors.Add, (text, clear) =>
+                {
+                    lock (received) received.Add(Tuple.Create(text, clear));
+                    got.Release();
+                    if (received.Count == 1) Thread.Sleep(300);
+                })
                 {
                     ComSetting = new ComSettings { ComPort = pair.PortName, Baudrate = 115200, Databits = 8, Stopbits = StopBits.One, Parity = Parity.None }
                 };
@@ -103,8 +109,7 @@ namespace CSharp.Tests
                 // A block is handed over after a pause; a NUL in it asks to clear the screen.
                 pair.Write("\0main menu\r\n");
                 Assert.True(got.Wait(3000));
-                // The next text comes a moment later, as a device's next answer does.
-                Thread.Sleep(100);
+                // Text that comes while that block is still being handed over is kept for the next.
                 pair.Write("parameter 07 = 1500\r\n");
                 Assert.True(got.Wait(3000));
                 com.CloseComPort();

@@ -49,6 +49,31 @@ namespace CSharp.Tests
         }
 
         [Fact]
+        public void Recording_SumsTheOutputCapacityOverEachInterval()
+        {
+            var trace = new AdiTraceData(_ => { });
+            // 48 V and 10 A for 1.5 s twice: 480 W * 3 s.
+            foreach (int ms in new[] { 0, 1500, 3000 })
+                trace.AddData(1, new AdiData { Timestamp = Start.AddMilliseconds(ms), P07_McLinkVoltage = 48, P08_BatteryCurrent = 10 });
+
+            Assert.Equal(480 * 3 / 3600.0, trace.GetData(2)[0].AddData.OutputCapacity, 6);
+        }
+
+        [Fact]
+        public void SaveAndExport_ReportAPathThatCannotBeWritten()
+        {
+            var errors = new List<Exception>();
+            var trace = Recorded(2, errors);
+            string folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
+
+            Assert.False(trace.Save(Path.Combine(folder, "trace.mct")));
+            trace.ExportToCsv(Path.Combine(folder, "trace.csv"));
+
+            Assert.Equal(2, errors.Count);
+            Assert.All(errors, e => Assert.IsAssignableFrom<IOException>(e));
+        }
+
+        [Fact]
         public void SaveAndLoad_RoundTripsTheSamples()
         {
             var errors = new List<Exception>();
@@ -56,7 +81,7 @@ namespace CSharp.Tests
             var trace = Recorded(4, errors);
             trace.AddData(2, Sample(4));
             trace.GetData(0)[0].GpsData = new AdiGpsData { GpsLat = "48.1" };
-            trace.Save(file);
+            Assert.True(trace.Save(file));
 
             var loaded = new AdiTraceData(errors.Add);
             loaded.Load(file);
@@ -227,6 +252,17 @@ namespace CSharp.Tests
             Assert.True(data.BalancerBit[13] && data.BalancerBit[0] && !data.BalancerBit[1]);
             Assert.True(data.ErrorBits[31] && data.ErrorBits[2]);
             Assert.True(data.StatusBits[14]);
+        }
+
+        [Fact]
+        public void Save_ReportsAPathThatCannotBeWritten()
+        {
+            var errors = new List<Exception>();
+            var trace = new BmsTraceData(errors.Add);
+            trace.AddData(Sample(0));
+
+            Assert.False(trace.Save(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString(), "trace.bmt")));
+            Assert.IsAssignableFrom<IOException>(Assert.Single(errors));
         }
 
         [Fact]

@@ -26,7 +26,8 @@ Public Class AdiComTests
     End Function
 
     Private Shared Function OpenOn(pair As PortPair, decoded As CountdownEvent) As ADI_Com
-        Dim com As New ADI_Com With {.ComPort = pair.PortName, .StopBits = IO.Ports.StopBits.One}
+        ' The other port settings keep their defaults (115200 8N1).
+        Dim com As New ADI_Com With {.ComPort = pair.PortName}
         AddHandler com.ViewDataChanged, Sub() decoded.Signal()
         Assert.True(com.OpenComPort())
         Return com

@@ -27,17 +27,22 @@ Public Class BmsComTests
         Return f
     End Function
 
+    Friend Shared Function SlowFrame() As Byte()
+        Dim slow = Block("BMS_RD_DATA_SLOW", 4711, length:=64)
+        BitConverter.GetBytes(CUShort(51800)).CopyTo(slow, 24)   ' nominal voltage 51.8 V
+        BitConverter.GetBytes(&H1000000).CopyTo(slow, 42)         ' E_SumUnload, its top byte 1
+        Encoding.ASCII.GetBytes("BMS 2.1.10").CopyTo(slow, 46)    ' ten characters
+        BitConverter.GetBytes(CShort(950)).CopyTo(slow, 60)
+        Return slow
+    End Function
+
     <Fact>
     Public Sub FastAndSlowData_AreDecoded()
         Dim com As New BMS_Com
         Dim views = 0
         AddHandler com.ViewDataChanged, Sub() views += 1
         com.CheckDataExternal(FastFrame(), BMS_Com.Command.BMS_RD_DATA_FAST)
-        Dim slow = Block("BMS_RD_DATA_SLOW", 4711, length:=64)
-        BitConverter.GetBytes(CShort(25900)).CopyTo(slow, 24)
-        Encoding.ASCII.GetBytes("BMS 2.1").CopyTo(slow, 46)
-        BitConverter.GetBytes(CShort(950)).CopyTo(slow, 60)
-        com.CheckDataExternal(slow, BMS_Com.Command.BMS_RD_DATA_SLOW)
+        com.CheckDataExternal(SlowFrame(), BMS_Com.Command.BMS_RD_DATA_SLOW)
 
         Dim d = com.Data
         Assert.Equal(2, views)
@@ -50,9 +55,34 @@ Public Class BmsComTests
         Assert.True(d.ErrorBits(0) AndAlso d.ErrorBits(14) AndAlso Not d.ErrorBits(1))
         Assert.True(com.LoggedIn)
         Assert.Equal(4711, d.Serialnumber)
-        Assert.Equal(25900UI, d.U_Nenn)
-        Assert.Equal("BMS 2.1", d.Firmwareversion)
+        Assert.Equal(51800UI, d.U_Nenn)
+        Assert.Equal(&H1000000UI, d.E_SumUnload)
+        Assert.Equal("BMS 2.1.10", d.Firmwareversion)
         Assert.Equal(950, d.slow_soh)
+    End Sub
+
+    <Fact>
+    Public Sub BmsDataOfTheOtherVersion_ReadsTheSameBlocks()
+        Dim data As New BMS_Data
+        Dim fast = FastFrame()
+        BitConverter.GetBytes(&H80004001).CopyTo(fast, 121)     ' error bit 31 set
+        data.ExtractFast(fast, 15)
+        data.ExtractSlow(SlowFrame(), 15)
+        Assert.Equal(&H80004001, data.ErrorDword)
+        Assert.True(data.ErrorBits(31))
+        Assert.Equal(51800UI, data.U_Nenn)
+        Assert.Equal("BMS 2.1.10", data.Firmwareversion)
+    End Sub
+
+    <Fact>
+    Public Sub OpenComPort_WithTheDefaultSettingsAsksForTheSerialNumber()
+        Using pair As New PortPair()
+            Dim com As New BMS_Com With {.ComPort = pair.PortName}
+            Assert.True(com.OpenComPort())
+            Dim request = pair.Read(32)
+            com.CloseComPort()
+            Assert.Equal("BMS_RD_SERNR", Encoding.ASCII.GetString(request, 0, 16).Trim())
+        End Using
     End Sub
 
     <Fact>

@@ -20,6 +20,16 @@ Public Class MainWindowTests
     Public Sub Settings_AreAppliedSavedAndReadAtTheNextStart()
         Using pair As New PortPair()
             Dim first = Started()
+            ' Closing the dialog without OK keeps every value.
+            Dim fastInterval = GetField(Of Integer)(first, "BmsFastIntervall")
+            WhenShown(Of FrmEinstellungen)(Sub(dialog)
+                                               dialog.nudBmsFastIntervall.Value = fastInterval + 100
+                                               dialog.Close()
+                                           End Sub)
+            first.MenuAdjust.PerformClick()
+            Assert.Equal(fastInterval, GetField(Of Integer)(first, "BmsFastIntervall"))
+            Assert.Equal(fastInterval, GetField(Of BMS_Com)(first, "BCom").FastRequestIntervall)
+
             Dim okWithBadEntry As Boolean = True
             WhenShown(Of FrmEinstellungen)(Sub(dialog)
                                                dialog.cbPort.SelectedItem = pair.PortName
@@ -115,13 +125,32 @@ Public Class MainWindowTests
         SetField(form, "sbAdiCSV", New Text.StringBuilder())
         CallPrivate(form, "bwSaveAdiData_DoWork", Nothing, Nothing)
         form.DgvAdi.Rows.Clear()
-        SetField(form, "LoadAdiSequenceDataFileName", file)
-        CallPrivate(form, "bwLoadAdiSequenceData_DoWork", Nothing, Nothing)
-        CallPrivate(form, "bwLoadAdiSequenceData_Completed", Nothing, Nothing)
+        LoadSteps(form, file)
         Assert.Equal("200", form.DgvAdi(0, 1).Value.ToString())
         Assert.Equal("2", form.DgvAdi(6, 1).Value.ToString())
         Assert.True(form.StartAdiSequenceEnabled)
+        ' A file that is no step table is reported and leaves the table as it is, edits included.
+        form.DgvAdi(0, 1).Value = "300"
+        IO.File.WriteAllText(file, "something else")
+        ClickWhenShown("OK")
+        LoadSteps(form, file)
+        Assert.Equal("300", form.DgvAdi(0, 1).Value.ToString())
         form.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Loads a step table through a worker made as the context menu makes it.
+    ''' </summary>
+    Private Shared Sub LoadSteps(form As MainWindow, file As String)
+        Dim done As Boolean = False
+        Dim worker As New ComponentModel.BackgroundWorker()
+        AddHandler worker.RunWorkerCompleted, Sub() done = True
+        SetField(form, "LoadAdiSequenceDataFileName", file)
+        form.GetType().GetProperty("bwLoadAdiSequenceData", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(form, worker)
+        OnUiContext(Sub()
+                        worker.RunWorkerAsync()
+                        PumpUntil(Function() done)
+                    End Sub)
     End Sub
 
     <Fact>
@@ -182,5 +211,98 @@ Public Class MainWindowTests
             PumpUntil(Function() Not bms.ComStatusOK)
             form.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Closing_WithAnUnsavedTraceStaysOpenUntilItIsSavedOrDropped()
+        Using pair As New PortPair()
+            Dim form = Started()
+            Dim com = GetField(Of ADI_Com)(form, "AdiCom")
+            com.ComPort = pair.PortName
+            Assert.True(com.OpenComPort())
+            Dim trace As New AdiTrace.AdiTraceData(AddressOf form.ShowError)
+            trace.AddData(1, New [Shared].Model.AdiData With {.Timestamp = Now})
+            SetField(form, "AdiTraceData", trace)
+            SetField(form, "TraceType", MainWindow.TraceTypes.ADI)
+            SetField(form, "TraceExists", True)
+            SetField(form, "TraceSaved", False)
+
+            ' Cancel on the prompt: the window, its link and its pipe token stay.
+            ClickWhenShown("Cancel")
+            form.Close()
+            Application.DoEvents()
+            Assert.False(form.IsDisposed)
+            Assert.True(com.ComActive)
+            Assert.False(GetField(Of CancellationTokenSource)(form, "_cts").IsCancellationRequested)
+
+            ' Yes, then the save dialog cancelled: nothing was saved, so the window stays.
+            ClickWhenShown("Yes", Sub() ClickWhenShown("Cancel"))
+            form.Close()
+            Application.DoEvents()
+            Assert.False(form.IsDisposed)
+            Assert.True(com.ComActive)
+
+            ' No drops the trace: the link is closed and the window closes.
+            ClickWhenShown("No")
+            form.Close()
+            PumpUntil(Function() form.IsDisposed)
+            Assert.False(com.ComActive)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TracePlayback_ShowsTheFirstDrivesReferences()
+        Dim form = Started()
+        Dim file = Path.GetTempFileName()
+        Dim trace As New AdiTrace.AdiTraceData(AddressOf form.ShowError)
+        Dim start = New Date(2026, 1, 2, 10, 0, 0)
+        For i = 0 To 2
+            trace.AddData(1, New [Shared].Model.AdiData With {.Timestamp = start.AddMilliseconds(100 * i)}, New [Shared].Model.ControlData With {.McSetpoint = 100})
+            trace.AddData(2, New [Shared].Model.AdiData With {.Timestamp = start.AddMilliseconds(100 * i + 10)}, New [Shared].Model.ControlData With {.McSetpoint = 900})
+        Next
+        Assert.True(trace.Save(file))
+        CallPrivate(form, "LadeMC", file)
+        Application.DoEvents()
+        Assert.Equal("100", form.tboxAdiRpm.Text)
+        Assert.Equal(100, form.tbAdiRpm.Value)
+        form.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Takes the commands a parameter set sends, in place of the serial monitor.
+    ''' </summary>
+    Private Class RecordingSend
+        Implements [Shared].ISerialSend
+        Public ReadOnly Commands As New List(Of String)
+        Public Sub SendCommand(Command As String) Implements [Shared].ISerialSend.SendCommand
+            SyncLock Commands
+                Commands.Add(Command)
+            End SyncLock
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ParameterSet_AbortStopsTheSendAndNoSecondOneStartsMeanwhile()
+        Dim form = Started()
+        Dim sent As New RecordingSend()
+        GetField(Of MotorController.SendParameterSet)(form, "sendSerialData").ISerialSend = sent
+        Dim parameters As New [Shared].Model.ParameterSet()
+        For i = 0 To 1
+            parameters.ParameterList.Add(New [Shared].Model.ParameterItem With {.Index = "0" & i, .Separator = ",", .Value = "1", .EndChar = vbCr, .WaitTime = 300})
+        Next
+        GetField(Of MotorController.DataAccess)(form, "serialDataAccess").ParameterDict("Set_A") = parameters
+        SetField(form, "selectedDataSet", "Set_A")
+
+        ' Execute, Abort, and Execute again while the first send is still waiting.
+        OnUiContext(Sub()
+                        For click = 1 To 3
+                            CallPrivate(form, "btnExecute_Click", form.btnExecute, EventArgs.Empty)
+                        Next
+                        PumpUntil(Function() form.btnExecute.Text = "Execute")
+                        Thread.Sleep(700)
+                        Application.DoEvents()
+                    End Sub)
+        Assert.Equal({"00,1" & vbCr}, sent.Commands)
+        form.Close()
     End Sub
 End Class

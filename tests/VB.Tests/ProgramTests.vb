@@ -56,4 +56,45 @@ Public Class ProgramTests
         Assert.Contains("signature", lic.ErrorTxt)
         Assert.False(lic.ValidateLicenseAttibute("MotorControl"))
     End Sub
+
+    <Fact>
+    Public Sub CorrectedTimer_IsOnScheduleAgainAfterALateTick()
+        Dim timer As New CorrectedTimer(100)
+        timer.Enabled = True
+        ' The ticks are driven from here, at fixed times after the start.
+        Dim inner = GetField(Of Timers.Timer)(timer, "T")
+        inner.Enabled = False
+        Dim clock = Stopwatch.StartNew()
+        For Each at In {150, 350, 550}      ' on time, one interval late, on time again
+            Do While clock.ElapsedMilliseconds < at
+                Threading.Thread.Sleep(1)
+            Loop
+            CallPrivate(timer, "iTick")
+        Next
+        ' The next tick is due at 600, about 50 ms on, not another interval later.
+        Assert.InRange(inner.Interval, 1.0, 99.0)
+        timer.Enabled = False
+    End Sub
+
+    <Fact>
+    Public Sub MotorData_KeepsItsBytesAndWords()
+        Dim data As New MotorData With {.Steuerbyte = &H11, .Errorbyte = &H81, .BmsStatuswort = &H80000001UI}
+        Assert.Equal(&H11, data.Steuerbits.ControlByte)
+        Assert.True(data.Steuerbits.Bit_04_Livebit)
+        Assert.Equal(&H81, data.Errorbits.ErrorByte)
+        Assert.True(data.Errorbits.Bit_07_PotiNichtAufMin)
+        Assert.Equal(&H80000001UI, data.BmsStatuswort)
+    End Sub
+
+    <Fact>
+    Public Sub RcmClock_PcTimeCanBeSetAgainAfterAWrongEntry()
+        Using dialog As New FrmSetRcmDT()
+            dialog.Show()
+            dialog.CbPc.Checked = False
+            dialog.TbRmcDate.Text = "99.99.2026"
+            Assert.False(dialog.BtnSet.Enabled)
+            dialog.CbPc.Checked = True
+            Assert.True(dialog.BtnSet.Enabled)
+        End Using
+    End Sub
 End Class

@@ -34,9 +34,27 @@ Friend Module Reach
         Do Until condition()
             Assert.True(watch.ElapsedMilliseconds < timeoutMs, "timed out")
             Application.DoEvents()
+            Dim context = TryCast(Threading.SynchronizationContext.Current, PumpContext)
+            Dim posted As Action = Nothing
+            While context IsNot Nothing AndAlso context.Posted.TryDequeue(posted)
+                posted()
+            End While
             Threading.Thread.Sleep(10)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Plays the part of the UI thread's synchronization context: what is posted to it runs on the
+    ''' test's thread while PumpUntil pumps. (Mono's Windows Forms context sends everything to the
+    ''' thread that used it first, which in a test run is not always the test's.)
+    ''' </summary>
+    Private Class PumpContext
+        Inherits Threading.SynchronizationContext
+        Public ReadOnly Posted As New Concurrent.ConcurrentQueue(Of Action)
+        Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+            Posted.Enqueue(Sub() d(state))
+        End Sub
+    End Class
 
     ''' <summary>
     ''' Runs act on the first open form of type TForm once it shows (for modal dialogs).
@@ -52,4 +70,42 @@ Friend Module Reach
                                End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>
+    ''' Runs act as on the program's UI thread: awaits and BackgroundWorker completions come back to
+    ''' this thread while PumpUntil pumps.
+    ''' </summary>
+    Sub OnUiContext(act As Action)
+        Dim previous = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New PumpContext())
+        Try
+            act()
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(previous)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the button with this text on the next dialog that shows one (Mono shows message boxes
+    ''' and file dialogs as forms), then runs andThen.
+    ''' </summary>
+    Sub ClickWhenShown(buttonText As String, Optional andThen As Action = Nothing)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso TypeOf f IsNot EDriveStudio.MainWindow).ToList()
+                                       Dim button = ButtonsOf(dialog).FirstOrDefault(Function(b) b.Text = buttonText)
+                                       If button IsNot Nothing Then
+                                           timer.Stop()
+                                           button.PerformClick()
+                                           andThen?.Invoke()
+                                           Return
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Function ButtonsOf(parent As Control) As IEnumerable(Of Button)
+        Return parent.Controls.OfType(Of Button)().Concat(parent.Controls.Cast(Of Control)().SelectMany(AddressOf ButtonsOf))
+    End Function
 End Module

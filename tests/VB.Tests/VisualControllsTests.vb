@@ -61,6 +61,18 @@ Public Class VisualControllsTests
         Assert.False(IsColor(bmp, 30, 100, Color.LimeGreen))
     End Sub
 
+    <Fact>
+    Public Sub Bargraph_FillsFromTheZeroOfARangeAcrossZero()
+        Dim bar As New Bargraph With {.Width = 200, .Height = 20, .maxValue = 80, .minValue = -20, .Value = 10}
+        Dim bmp = Paint(bar)
+        ' Zero sits at 20 % of the width: the bar for 10 runs from x 40 to about 60.
+        Assert.True(IsColor(bmp, 50, 3, Color.LimeGreen))
+        Assert.False(IsColor(bmp, 170, 3, Color.LimeGreen))
+        ' A range that ends at zero paints its zero.
+        Dim toZero As New Bargraph With {.Width = 200, .Height = 20, .minValue = -10, .maxValue = 0, .Value = 0}
+        Paint(toZero)
+    End Sub
+
     <Theory>
     <InlineData(Indikator.EStatus.White, "White")>
     <InlineData(Indikator.EStatus.Red, "Red")>

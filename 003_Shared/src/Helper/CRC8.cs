@@ -23,7 +23,7 @@ namespace Shared.Helper
                     crc = (byte)((byte)(crc >> 1) & 255);
                     value = (byte)((byte)(value >> 1) & 255);
 
-                    if (dividend != 0) crc = (byte)(crc ^ 8);
+                    if (dividend != 0) crc = (byte)(crc ^ 140);
                 }
             }
 
@@ -49,8 +49,8 @@ namespace Shared.Helper
                     crc = (byte)(crc / 2 & 255);
                     value = (byte)(value / 2 & 255);
 
-                    // Division by 2 is the same right shift as in the overload above, but this
-                    // overload XORs in 140.
+                    // Division by 2 is the same right shift as in the overload above, and the
+                    // same polynomial 140 is XORed in.
                     if (dividend != 0) crc = (byte)(crc ^ 140);
                 }
             }

@@ -43,11 +43,11 @@ namespace Shared.Helper
             if (_averageCount <= 0)
                 return value;
 
-            // _index is always below 24 here, so the write stays inside the array.
+            // _index is always below 25 here, so the write stays inside the array.
             _dataArray[_index] = value;
             _index++;
 
-            if (_index >= 24)
+            if (_index >= 25)
                 _index = 0;
 
             return GetAverageValue();
@@ -56,12 +56,12 @@ namespace Shared.Helper
         private double GetAverageValue()
         {
             double sum = 0.0;
-            // Walks back from the newest value and wraps negative indices by adding 24.
+            // Walks back from the newest value and wraps negative indices by adding 25.
             for (int i = 0; i < _averageCount; i++)
             {
                 int idx = _index - i - 1;
                 if (idx < 0)
-                    idx += 24;
+                    idx += 25;
 
                 sum += _dataArray[idx];
             }

@@ -102,9 +102,8 @@ namespace Shared.Helper
         /// </summary>
         public static string ConvertToString(byte[] Input, int Start, ushort Lenght)
         {
-            // Starts with one zero byte, so a range that holds only zeros yields a one-character
-            // string, not an empty one.
-            byte[] tmp = new byte[1];
+            // Starts empty, so a range that holds only zeros yields an empty string.
+            byte[] tmp = new byte[0];
             int i;
             short counter;
             counter = 0;

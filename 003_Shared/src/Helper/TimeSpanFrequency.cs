@@ -110,9 +110,8 @@ namespace Shared.Helper
                     }
                 }
 
-                // With no recorded gaps occurance is 0, so this gives NaN, and the int cast does
-                // not yield a meaningful time.
-                double d1 = (double)bla / occurance;
+                // With no recorded gaps occurance is 0, and the time is 0.
+                double d1 = occurance == 0 ? 0 : (double)bla / occurance;
 
 
                 return (int)Math.Round(d1);
