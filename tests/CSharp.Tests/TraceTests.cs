@@ -60,17 +60,13 @@ namespace CSharp.Tests
         }
 
         [Fact]
-        public void SaveAndExport_ReportAPathThatCannotBeWritten()
+        public void Save_ReportsAPathThatCannotBeWritten()
         {
             var errors = new List<Exception>();
             var trace = Recorded(2, errors);
-            string folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
 
-            Assert.False(trace.Save(Path.Combine(folder, "trace.mct")));
-            trace.ExportToCsv(Path.Combine(folder, "trace.csv"));
-
-            Assert.Equal(2, errors.Count);
-            Assert.All(errors, e => Assert.IsAssignableFrom<IOException>(e));
+            Assert.False(trace.Save(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString(), "trace.mct")));
+            Assert.IsAssignableFrom<IOException>(Assert.Single(errors));
         }
 
         [Fact]

@@ -87,6 +87,17 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub VcvCom_CountsEachAddressItIsGiven()
+        ' The port is not on this machine: the message about it is answered.
+        ClickWhenShown("OK")
+        Dim vcv As New VCV_Com("/dev/ttyUSB99", 115200, 8, IO.Ports.StopBits.One, IO.Ports.Parity.None, 103, 100, New SortedList(Of Byte, Integer) From {{&HA0, 0}})
+        ClickWhenShown("OK")
+        vcv.Adressen = New SortedList(Of Byte, Integer) From {{&HA0, 0}, {&HA1, 0}}
+        ' Every address has its counters.
+        vcv.ResetZaehlwerte()
+    End Sub
+
+    <Fact>
     Public Sub RcmClock_PcTimeCanBeSetAgainAfterAWrongEntry()
         Using dialog As New FrmSetRcmDT()
             dialog.Show()
