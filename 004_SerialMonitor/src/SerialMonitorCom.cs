@@ -60,6 +60,9 @@ namespace SerialMonitor
       // The interval is copied when the timer is created, so a later change to TimeOutRecievedText
       // takes effect only when a handler sets the interval again.
       recievedEndTimer.Interval = TimeOutRecievedText;
+      // One tick per pause: a handler that runs longer than the interval gets no second tick
+      // that would hand over an empty block.
+      recievedEndTimer.AutoReset = false;
       recievedEndTimer.Enabled = false;
       recievedEndTimer.Elapsed += RecievedEnd_Elapsed;
 

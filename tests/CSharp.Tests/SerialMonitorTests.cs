@@ -89,12 +89,14 @@ namespace CSharp.Tests
                 var received = new List<Tuple<string, bool>>();
                 var errors = new List<string>();
                 var got = new SemaphoreSlim(0);
+                // Timer ticks get a free pool thread at once, as on an idle machine.
+                ThreadPool.SetMinThreads(16, 16);
                 // The first block's handler takes a while, as a busy window does.
                 var com = new SerialMonitorCom(errors.Add, (text, clear) =>
                 {
                     lock (received) received.Add(Tuple.Create(text, clear));
                     got.Release();
-                    if (received.Count == 1) Thread.Sleep(300);
+                    if (received.Count == 1) Thread.Sleep(1000);
                 })
                 {
                     ComSetting = new ComSettings { ComPort = pair.PortName, Baudrate = 115200, Databits = 8, Stopbits = StopBits.One, Parity = Parity.None }
@@ -109,7 +111,9 @@ namespace CSharp.Tests
                 // A block is handed over after a pause; a NUL in it asks to clear the screen.
                 pair.Write("\0main menu\r\n");
                 Assert.True(got.Wait(3000));
-                // Text that comes while that block is still being handed over is kept for the next.
+                // Text that comes while that block is still being handed over, after a second
+                // pause has passed, is kept for the next block.
+                Thread.Sleep(800);
                 pair.Write("parameter 07 = 1500\r\n");
                 Assert.True(got.Wait(3000));
                 com.CloseComPort();
