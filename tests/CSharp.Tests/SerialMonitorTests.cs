@@ -89,8 +89,6 @@ namespace CSharp.Tests
                 var received = new List<Tuple<string, bool>>();
                 var errors = new List<string>();
                 var got = new SemaphoreSlim(0);
-                // Timer ticks get a free pool thread at once, as on an idle machine.
-                ThreadPool.SetMinThreads(16, 16);
                 // The first block's handler takes a while, as a busy window does.
                 var com = new SerialMonitorCom(errors.Add, (text, clear) =>
                 {
