@@ -39,7 +39,7 @@ namespace AdiTrace
         private const byte traceVersion = 2;
         private List<AdiChannelData> deviceDataList;
         private StringBuilder sbCsv;
-        private ushort motorRuntimeSetpoint;
+        private ushort operationTimeAtStart;
         private double lastOutputCapacity;
         private DateTime lastTimeStamp;
         private int intervall;        //Speicherintervall
@@ -51,8 +51,8 @@ namespace AdiTrace
 
         private BackgroundWorker importWorker;
         private BackgroundWorker importWorkerTraceCsv;
-        private TimeSpanFrequency TSF1;
-        private TimeSpanFrequency TSF2;
+        private TimeSpanFrequency timeSpanFrequency1;
+        private TimeSpanFrequency timeSpanFrequency2;
         private AdiChannelData[,] newArray;
 
         private bool adiChannelDataWithoutGap1000corrected;
@@ -89,7 +89,7 @@ namespace AdiTrace
 
             if (deviceDataList.Count == 0)
             {
-                motorRuntimeSetpoint = adidata.P16_OperationTime;
+                operationTimeAtStart = adidata.P16_OperationTime;
                 adiChannelData.AddData.MotorRuntime = 0;
                 lastTimeStamp = adidata.Timestamp;
                 lastOutputCapacity = 0;
@@ -97,7 +97,7 @@ namespace AdiTrace
             }
             else
             {
-                adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - motorRuntimeSetpoint);
+                adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - operationTimeAtStart);
                 intervall = (int)adidata.Timestamp.Subtract(lastTimeStamp).TotalMilliseconds;
                 adiChannelData.AddData.OutputCapacity = adidata.P07_McLinkVoltage* adidata.P08_BatteryCurrent* (intervall / 1000.0 /3600.0) + lastOutputCapacity;
                 lastOutputCapacity = adiChannelData.AddData.OutputCapacity;
@@ -118,7 +118,7 @@ namespace AdiTrace
 
             if (deviceDataList.Count == 0)
             {
-                motorRuntimeSetpoint = adidata.P16_OperationTime;
+                operationTimeAtStart = adidata.P16_OperationTime;
                 adiChannelData.AddData.MotorRuntime = 0;
                 lastTimeStamp = adidata.Timestamp;
                 lastOutputCapacity = 0;
@@ -126,7 +126,7 @@ namespace AdiTrace
             }
             else
             {
-                adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - motorRuntimeSetpoint);
+                adiChannelData.AddData.MotorRuntime = (ushort)(adidata.P16_OperationTime - operationTimeAtStart);
                 intervall = (int)adidata.Timestamp.Subtract(lastTimeStamp).TotalMilliseconds;
                 adiChannelData.AddData.OutputCapacity = adidata.P07_McLinkVoltage * adidata.P08_BatteryCurrent * (intervall / 1000.0 / 3600.0) + lastOutputCapacity;
                 lastOutputCapacity = adiChannelData.AddData.OutputCapacity;
@@ -203,8 +203,8 @@ namespace AdiTrace
                         deviceDataList.Clear();
                         newArray = null;
 
-                        byte traceVersion_ = (byte)bformatter.Deserialize(stream);
-                        if (traceVersion_ == 2)
+                        byte fileVersion = (byte)bformatter.Deserialize(stream);
+                        if (fileVersion == traceVersion)
                         {
                             deviceDataList = (List<AdiChannelData>)bformatter.Deserialize(stream);
                             GetTimeSpan();
@@ -480,11 +480,11 @@ namespace AdiTrace
             {
                 adiRawDataList1 = LoadCsv(files[0]);
 
-                if ((adiRawDataList1 != null))
+                if (adiRawDataList1 != null)
                 {
                     adiRawDataList2 = LoadCsv(files[1]);
 
-                    if ((adiRawDataList2 != null))
+                    if (adiRawDataList2 != null)
                     {
                         var adiRawDataListTS = CalcTimeStamp(adiRawDataList1);
                         var adiRawDataList2TS = CalcTimeStamp(adiRawDataList2);
@@ -618,8 +618,7 @@ namespace AdiTrace
                     if (timeSpan.TotalMilliseconds <= toleranceTime)
                     {
                         string json = JsonConvert.SerializeObject(array[indexPrevItem, 0]);
-                        AdiChannelData newCopy = JsonConvert.DeserializeObject<AdiChannelData>(json);
-                        array[i, 0] = newCopy;
+                        array[i, 0] = JsonConvert.DeserializeObject<AdiChannelData>(json);
                     }
 
                 }
@@ -646,8 +645,7 @@ namespace AdiTrace
                     if (timeSpan.TotalMilliseconds <= toleranceTime)
                     {
                         string json = JsonConvert.SerializeObject(array[indexPrevItem, 1]);
-                        AdiChannelData newCopy = JsonConvert.DeserializeObject<AdiChannelData>(json);
-                        array[k, 1] = newCopy;
+                        array[k, 1] = JsonConvert.DeserializeObject<AdiChannelData>(json);
                     }
 
                 }
@@ -702,13 +700,11 @@ namespace AdiTrace
 
         }
 
-        private void importWorker_RunWorkerCompleted(
-  object sender, RunWorkerCompletedEventArgs e)
+        private void importWorker_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
         {
             if (e.Error != null)
             {
-                Exception lastException = e.Error.GetBaseException();
-                ShowError(lastException);
+                ShowError(e.Error.GetBaseException());
             }
 
             CsvImportDone();
@@ -808,10 +804,10 @@ namespace AdiTrace
 
 
                         double.TryParse(values[14], out valueDouble);
-                        adiData.P14_MotorCurrent = (double)((short)valueDouble);
+                        adiData.P14_MotorCurrent = (short)valueDouble;
 
                         double.TryParse(values[15], out valueDouble);
-                        adiData.P15_BatteryCapacity = (double)((ushort)valueDouble);
+                        adiData.P15_BatteryCapacity = (ushort)valueDouble;
 
                         int.TryParse(values[16], out valueInt);
                         adiData.P16_OperationTime = (ushort)valueInt;
@@ -958,13 +954,13 @@ namespace AdiTrace
 
                         if (adiCsvRawDataList.Count == 0)
                         {
-                            motorRuntimeSetpoint = adiData.P16_OperationTime;
+                            operationTimeAtStart = adiData.P16_OperationTime;
                             additionalData.MotorRuntime = 0;
                             lastOutputCapacity = 0;
                         }
                         else
                         {
-                            additionalData.MotorRuntime = (ushort)(adiData.P16_OperationTime - motorRuntimeSetpoint);
+                            additionalData.MotorRuntime = (ushort)(adiData.P16_OperationTime - operationTimeAtStart);
                             additionalData.OutputCapacity = adiData.P07_McLinkVoltage * adiData.P08_BatteryCurrent * (additionalData.Intervall / 1000.0 / 3600.0) + lastOutputCapacity;
                             lastOutputCapacity = additionalData.OutputCapacity;
                         }
@@ -1007,7 +1003,7 @@ namespace AdiTrace
             {
                 adiChannelDataList = LoadTraceExportCsv(file);
 
-                if ((adiChannelDataList != null))
+                if (adiChannelDataList != null)
                 {
                     deviceDataList.AddRange(adiChannelDataList);
                     GetTimeSpan();
@@ -1020,13 +1016,11 @@ namespace AdiTrace
             }
         }
 
-        private void importWorkerTraceCsv_RunWorkerCompleted(
-object sender, RunWorkerCompletedEventArgs e)
+        private void importWorkerTraceCsv_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
         {
             if (e.Error != null)
             {
-                Exception lastException = e.Error.GetBaseException();
-                ShowError(lastException);
+                ShowError(e.Error.GetBaseException());
             }
 
             TraceCsvImportDone();
@@ -1344,17 +1338,17 @@ object sender, RunWorkerCompletedEventArgs e)
                 rowstr = rowdata;
             }
 
-            var adiCommands = rowstr.Split(';');
+            var fields = rowstr.Split(';');
 
-            if (!(adiCommands.GetUpperBound(0) == 84) & (adiCommands.GetUpperBound(0) < 21))
+            if (!(fields.GetUpperBound(0) == 84) & (fields.GetUpperBound(0) < 21))
             {
                 return 0;
             }
 
-            for (int i = 0; i < adiCommands.GetUpperBound(0) - 1; i++)
+            for (int i = 0; i < fields.GetUpperBound(0) - 1; i++)
             {
 
-                if (String.IsNullOrEmpty(adiCommands[i]) | !(CheckValidChar(adiCommands[i])))
+                if (String.IsNullOrEmpty(fields[i]) | !(CheckValidChar(fields[i])))
                 {
                     if (i < 21)
                     {
@@ -1372,12 +1366,12 @@ object sender, RunWorkerCompletedEventArgs e)
                 }
 
             }
-            return adiCommands.GetUpperBound(0);
+            return fields.GetUpperBound(0);
         }
 
         private bool CheckValidChar(string checkstring)
         {
-            char space = ';';
+            char semicolon = ';';
             char komma = ',';
             char minus = '-';
             char punkt = '.';
@@ -1389,7 +1383,7 @@ object sender, RunWorkerCompletedEventArgs e)
             for (int i = 0; i < checkstring.Length - 1; i++)
             {
                 if (!char.IsDigit(checkstring[i]) & !char.IsLetter(checkstring[i]) &
-                    (checkstring[i] != space) & (checkstring[i] != komma) &
+                    (checkstring[i] != semicolon) & (checkstring[i] != komma) &
                     (checkstring[i] != minus) & (checkstring[i] != punkt) &
                     (checkstring[i] != colon) & (checkstring[i] != whitespace) &
                     (checkstring[i] != plus) & (checkstring[i] != exp))
@@ -1403,26 +1397,26 @@ object sender, RunWorkerCompletedEventArgs e)
 
         private void GetTimeSpan()
         {
-            TSF1 = new TimeSpanFrequency();
-            TSF2 = new TimeSpanFrequency();
+            timeSpanFrequency1 = new TimeSpanFrequency();
+            timeSpanFrequency2 = new TimeSpanFrequency();
 
 
             foreach (var item in deviceDataList)
             {
                 if (item?.ChannelNr == 1)
                 {
-                    TSF1.AddTime(item.AdiData.Timestamp);
+                    timeSpanFrequency1.AddTime(item.AdiData.Timestamp);
                 }
 
                 if (item?.ChannelNr == 2)
                 {
-                    TSF2.AddTime(item.AdiData.Timestamp);
+                    timeSpanFrequency2.AddTime(item.AdiData.Timestamp);
                 }
 
             }
 
-            var time1 = TSF1.Time;
-            var time2 = TSF2.Time;
+            var time1 = timeSpanFrequency1.Time;
+            var time2 = timeSpanFrequency2.Time;
 
             if (time1 > 0 & time2 > 0)
             {
@@ -1438,13 +1432,13 @@ object sender, RunWorkerCompletedEventArgs e)
 
         private int GetTimeSpan(List<AdiCsvRawData> rawDataList)
         {
-            TimeSpanFrequency TSF = new TimeSpanFrequency();
+            TimeSpanFrequency timeSpanFrequency = new TimeSpanFrequency();
 
             foreach (var item in rawDataList)
             {
-                TSF.AddTime(item.AdiData.Timestamp);
+                timeSpanFrequency.AddTime(item.AdiData.Timestamp);
             }
-            return TSF.Time;
+            return timeSpanFrequency.Time;
         }
 
 

@@ -82,8 +82,8 @@ namespace BmsTrace
                     BinaryFormatter bformatter = new BinaryFormatter();
                     bformatter.Binder = new AdiTrace.TraceBinder(typeof(List<BmsData>), typeof(BmsData));
 
-                    byte traceVersion_ = (byte)bformatter.Deserialize(stream);
-                    if (traceVersion_ != traceVersion)
+                    byte fileVersion = (byte)bformatter.Deserialize(stream);
+                    if (fileVersion != traceVersion)
                     {
                         ShowError(new TraceVersionUnsupportedException(filename));
                         return;
