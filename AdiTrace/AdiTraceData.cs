@@ -217,7 +217,7 @@ namespace AdiTrace
                 }
                 catch (Exception)
                 {
-                    ShowError(new TracefileNotReadableExceptionException(filename));
+                    ShowError(new TracefileNotReadableException(filename));
                 }
             }
         }
@@ -495,12 +495,12 @@ namespace AdiTrace
                     }
                     else
                     {
-                        ShowError(new TracefileNotReadableExceptionException(files[1]));
+                        ShowError(new TracefileNotReadableException(files[1]));
                     }
                 }
                 else
                 {
-                    ShowError(new TracefileNotReadableExceptionException(files[0]));
+                    ShowError(new TracefileNotReadableException(files[0]));
                 }
             }
 
@@ -526,7 +526,7 @@ namespace AdiTrace
                 }
                 else
                 {
-                    ShowError(new TracefileNotReadableExceptionException(files[0]));
+                    ShowError(new TracefileNotReadableException(files[0]));
                 }
             }
         }
@@ -1011,7 +1011,7 @@ namespace AdiTrace
                 }
                 else
                 {
-                    ShowError(new TracefileNotReadableExceptionException(file));
+                    ShowError(new TracefileNotReadableException(file));
                 }
             }
         }

@@ -94,7 +94,7 @@ namespace BmsTrace
             }
             catch (Exception)
             {
-                ShowError(new TracefileNotReadableExceptionException(filename));
+                ShowError(new TracefileNotReadableException(filename));
             }
         }
 

@@ -544,7 +544,7 @@ Partial Public Class MainWindow
     ''' </summary>
     Public Sub ShowError(ByVal ex As Exception)
         If Not LanguageUS Then
-            If ex.GetType() Is GetType(Helper.TracefileNotReadableExceptionException) Then
+            If ex.GetType() Is GetType(Helper.TracefileNotReadableException) Then
                 MessageBox.Show("Die Tracedatei" & vbCrLf & ex.Message & vbCrLf & "ist nicht lesbar!")
             End If
 
@@ -552,7 +552,7 @@ Partial Public Class MainWindow
                 MessageBox.Show("Die Version der Tracedatei" & vbCrLf & ex.Message & vbCrLf & "wird nicht unterstützt!")
             End If
         Else
-            If ex.GetType() Is GetType(Helper.TracefileNotReadableExceptionException) Then
+            If ex.GetType() Is GetType(Helper.TracefileNotReadableException) Then
                 MessageBox.Show("The Tracefile" & vbCrLf & ex.Message & vbCrLf & "is not readable!")
             End If
 
@@ -560,7 +560,7 @@ Partial Public Class MainWindow
                 MessageBox.Show("The Version of the Tracefile" & vbCrLf & ex.Message & vbCrLf & "is unsupported!")
             End If
         End If
-        If ex.GetType() IsNot GetType(Helper.TracefileNotReadableExceptionException) AndAlso ex.GetType() IsNot GetType(Helper.TraceVersionUnsupportedException) Then
+        If ex.GetType() IsNot GetType(Helper.TracefileNotReadableException) AndAlso ex.GetType() IsNot GetType(Helper.TraceVersionUnsupportedException) Then
             MessageBox.Show(ex.Message, "Trace", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
     End Sub

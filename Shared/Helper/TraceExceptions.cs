@@ -5,9 +5,9 @@ namespace Shared.Helper
     /// <summary>
     /// A trace file that cannot be read; the message is the file's name.
     /// </summary>
-    public class TracefileNotReadableExceptionException : Exception
+    public class TracefileNotReadableException : Exception
     {
-        public TracefileNotReadableExceptionException(string filename) : base(filename) { }
+        public TracefileNotReadableException(string filename) : base(filename) { }
     }
 
     /// <summary>

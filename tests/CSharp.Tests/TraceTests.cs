@@ -103,7 +103,7 @@ namespace CSharp.Tests
             new AdiTraceData(errors.Add).Load(file);
 
             Assert.IsType<TraceVersionUnsupportedException>(errors[0]);
-            Assert.IsType<TracefileNotReadableExceptionException>(errors[1]);
+            Assert.IsType<TracefileNotReadableException>(errors[1]);
             Assert.Equal(file, errors[1].Message);
         }
 
@@ -207,7 +207,7 @@ namespace CSharp.Tests
             File.WriteAllText(file, "something else entirely" + Environment.NewLine + "1;2");
             WaitFor(done => { imported.CsvImportDone += () => done(); imported.ImportCsv(new[] { file, "" }); });
 
-            Assert.IsType<TracefileNotReadableExceptionException>(Assert.Single(errors));
+            Assert.IsType<TracefileNotReadableException>(Assert.Single(errors));
         }
     }
 
@@ -273,7 +273,7 @@ namespace CSharp.Tests
             new BmsTraceData(errors.Add).Load(file);
 
             Assert.IsType<TraceVersionUnsupportedException>(errors[0]);
-            Assert.IsType<TracefileNotReadableExceptionException>(errors[1]);
+            Assert.IsType<TracefileNotReadableException>(errors[1]);
         }
 
         [Fact]
