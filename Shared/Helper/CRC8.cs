@@ -20,8 +20,8 @@ namespace Shared.Helper
                     // Compares the low bit of the data with the low bit of the CRC to decide
                     // whether the polynomial is applied after the shift.
                     dividend = (byte)(1 & (value ^ crc));
-                    crc = (byte)((byte)(crc >> 1) & 255);
-                    value = (byte)((byte)(value >> 1) & 255);
+                    crc = (byte)(crc >> 1);
+                    value = (byte)(value >> 1);
 
                     if (dividend != 0) crc = (byte)(crc ^ 140);
                 }
@@ -46,8 +46,8 @@ namespace Shared.Helper
                 for (j = 0; j <= 7; j += 1)
                 {
                     dividend = (byte)(1 & (value ^ crc));
-                    crc = (byte)(crc / 2 & 255);
-                    value = (byte)(value / 2 & 255);
+                    crc = (byte)(crc / 2);
+                    value = (byte)(value / 2);
 
                     // Division by 2 is the same right shift as in the overload above, and the
                     // same polynomial 140 is XORed in.

@@ -66,8 +66,7 @@ namespace Shared.Helper
                 sum += _dataArray[idx];
             }
 
-            double avg = sum / _averageCount;
-            return avg;
+            return sum / _averageCount;
         }
     }
 

@@ -12,12 +12,12 @@ namespace Shared.Helper
         public static bool[] BitsToBooleanArray(UInt16 value)
         {
             bool[] arrBooleans = new bool[16];
-            UInt16 mini = 1;
+            UInt16 mask = 1;
 
             for (short i = 0; i < 16; i++)
             {
-                arrBooleans[i] = Convert.ToBoolean(value & mini);
-                mini = (UInt16)(mini << 1);
+                arrBooleans[i] = Convert.ToBoolean(value & mask);
+                mask = (UInt16)(mask << 1);
             }
             return arrBooleans;
         }
@@ -25,13 +25,13 @@ namespace Shared.Helper
         public static bool[] BitsToBooleanArray(Int32 value)
         {
             bool[] arrBooleans = new bool[32];
-            Int32 mini = 1;
+            Int32 mask = 1;
 
             for (short i = 0; i < 32; i++)
             {
                 // In the last pass the mask is the sign bit, so a negative value sets index 31.
-                arrBooleans[i] = Convert.ToBoolean(value & (int)mini);
-                mini = (int)mini << 1;
+                arrBooleans[i] = Convert.ToBoolean(value & mask);
+                mask = mask << 1;
             }
             return arrBooleans;
         }
@@ -70,9 +70,7 @@ namespace Shared.Helper
         {
             byte[] tmpData = new byte[4];
             tmpData[0] = Input[(Start + 1)]; tmpData[1] = Input[(Start + 2)]; tmpData[2] = Input[(Start + 3)]; tmpData[3] = Input[(Start + 4)];
-            int result = BitConverter.ToInt32(tmpData, 0);
-
-            return result;
+            return BitConverter.ToInt32(tmpData, 0);
         }
 
         /// <summary>
@@ -82,32 +80,26 @@ namespace Shared.Helper
         {
             byte[] tmpData = new byte[2];
             tmpData[0] = Input[(Start + 1)]; tmpData[1] = Input[(Start + 2)];
-            short result = BitConverter.ToInt16(tmpData, 0);
-
-            return result;
+            return BitConverter.ToInt16(tmpData, 0);
         }
 
         public static short ConvertToInt8(byte[] Input, int Start)
         {
-            byte[] tmpData = new byte[1];
-            tmpData[0] = Input[(Start + 1)];
-            short result = tmpData[0];
-
-            return result;
+            return Input[(Start + 1)];
         }
 
         /// <summary>
-        /// Copies Lenght+1 bytes from Start through Start+Lenght inclusive, dropping every zero
+        /// Copies Length+1 bytes from Start through Start+Length inclusive, dropping every zero
         /// byte, then decodes with code page 1252.
         /// </summary>
-        public static string ConvertToString(byte[] Input, int Start, ushort Lenght)
+        public static string ConvertToString(byte[] Input, int Start, ushort Length)
         {
             // Starts empty, so a range that holds only zeros yields an empty string.
             byte[] tmp = new byte[0];
             int i;
             short counter;
             counter = 0;
-            for (i = Start; i <= (Start + Lenght); i++)
+            for (i = Start; i <= (Start + Length); i++)
             {
                 if (Input[i] != 0)
                 {
@@ -121,11 +113,7 @@ namespace Shared.Helper
 
         public static byte ConvertToByte(byte[] Input, int Start)
         {
-            byte[] tmpData = new byte[1];
-            tmpData[0] = Input[(Start + 1)];
-            byte result = tmpData[0];
-
-            return result;
+            return Input[(Start + 1)];
         }
     }
 }

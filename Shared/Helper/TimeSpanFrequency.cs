@@ -56,7 +56,6 @@ namespace Shared.Helper
                             select pair;
                 
                 var result = new Dictionary<int, int>();
-                result.Clear();
                 foreach (var item in items)
                 {
                     result.Add(item.Key, item.Value);
@@ -86,7 +85,6 @@ namespace Shared.Helper
                             select pair;
                 
                 var sorted = new Dictionary<int, int>();
-                sorted.Clear();
                 foreach (var item in items)
                 {
                     sorted.Add(item.Key, item.Value);
@@ -94,27 +92,24 @@ namespace Shared.Helper
 
                 // Weighted mean of the two most frequent gaps, e.g. 10 ms seen 5 times and 12 ms
                 // seen 3 times gives (50+36)/8 = 10.75, rounded to 11.
-                int bla = 0;
-                int occurance = 0;
+                int weightedSum = 0;
+                int occurrences = 0;
                 int countIndex = 0;
                 
 
                 foreach (var item in sorted)
                 {
-                    occurance += item.Value;
-                    bla += item.Value * item.Key;
+                    occurrences += item.Value;
+                    weightedSum += item.Value * item.Key;
                     countIndex++;
-                    if (countIndex >= 2) //take only the two top felements
+                    if (countIndex >= 2) //take only the two top elements
                     {
                         break;
                     }
                 }
 
-                // With no recorded gaps occurance is 0, and the time is 0.
-                double d1 = occurance == 0 ? 0 : (double)bla / occurance;
-
-
-                return (int)Math.Round(d1);
+                // With no recorded gaps occurrences is 0, and the time is 0.
+                return (int)Math.Round(occurrences == 0 ? 0 : (double)weightedSum / occurrences);
             }
         }
     }
