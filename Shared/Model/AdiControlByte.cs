@@ -144,15 +144,15 @@ namespace Shared.Model
         {
             // The byte is widened to ushort for the helper. Only indices 0 to 7 are read, one for
             // each bit of the byte.
-            bool[] controlBytes = OwnConvert.BitsToBooleanArray((ushort)ControlByte);
-            this.Bit00_Enable = controlBytes[0];
-            this.Bit01_RemoteControl = controlBytes[1];
-            this.Bit02_Button = controlBytes[2];
-            this.Bit03_Spare = controlBytes[3];
-            this.Bit04_Livebit = controlBytes[4];
-            this.Bit05_BmsLimit = controlBytes[5];
-            this.Bit06_StatusPinF3 = controlBytes[6];
-            this.Bit07_StatusPinF4 = controlBytes[7];
+            bool[] controlBits = OwnConvert.BitsToBooleanArray((ushort)ControlByte);
+            this.Bit00_Enable = controlBits[0];
+            this.Bit01_RemoteControl = controlBits[1];
+            this.Bit02_Button = controlBits[2];
+            this.Bit03_Spare = controlBits[3];
+            this.Bit04_Livebit = controlBits[4];
+            this.Bit05_BmsLimit = controlBits[5];
+            this.Bit06_StatusPinF3 = controlBits[6];
+            this.Bit07_StatusPinF4 = controlBits[7];
         }
     }
 }
