@@ -20,11 +20,11 @@ namespace SerialMonitor
     }
 
     private SerialPort myComPort;
-    private Action<string, bool> recievedString;
+    private Action<string, bool> receivedString;
     private Action<string> showError;
     private Timer timeoutComTimer;
-    private Timer recievedEndTimer;
-    private StringBuilder recievedTextString;
+    private Timer receivedEndTimer;
+    private StringBuilder receivedTextString;
 
     private bool sendWithClearScreen;
 
@@ -35,19 +35,19 @@ namespace SerialMonitor
       set { comActive = value; }
     }
 
-    private string recievedText = "";
+    private string receivedText = "";
 
-    public double TimeOutRecievedText { get; set; } = 250;
+    public double TimeOutReceivedText { get; set; } = 250;
 
     /// <summary>
     /// Constructor of SerialMonitorCom
     /// only used in the additional method
     /// </summary>
     /// <param name="ShowError"> delegate, send back errors that are not visible in the Terminal</param>
-    /// <param name="RecievedString">delegate, send back the recieved Text from MonitorSM</param>
-    public SerialMonitorCom(Action<string> ShowError, Action<string, bool> RecievedString)
+    /// <param name="ReceivedString">delegate, send back the received Text from MonitorSM</param>
+    public SerialMonitorCom(Action<string> ShowError, Action<string, bool> ReceivedString)
     {
-      recievedString = RecievedString;
+      receivedString = ReceivedString;
       showError = ShowError;
       timeoutComTimer = new Timer();
       // This timer starts disabled and nothing shown here enables it, so the timeout error fires
@@ -56,17 +56,17 @@ namespace SerialMonitor
       timeoutComTimer.Enabled = false;
       timeoutComTimer.Elapsed += TimeoutComTimer_Elapsed;
 
-      recievedEndTimer = new Timer();
-      // The interval is copied when the timer is created, so a later change to TimeOutRecievedText
+      receivedEndTimer = new Timer();
+      // The interval is copied when the timer is created, so a later change to TimeOutReceivedText
       // takes effect only when a handler sets the interval again.
-      recievedEndTimer.Interval = TimeOutRecievedText;
+      receivedEndTimer.Interval = TimeOutReceivedText;
       // One tick per pause: a handler that runs longer than the interval gets no second tick
       // that would hand over an empty block.
-      recievedEndTimer.AutoReset = false;
-      recievedEndTimer.Enabled = false;
-      recievedEndTimer.Elapsed += RecievedEnd_Elapsed;
+      receivedEndTimer.AutoReset = false;
+      receivedEndTimer.Enabled = false;
+      receivedEndTimer.Elapsed += ReceivedEnd_Elapsed;
 
-      recievedTextString = new StringBuilder();
+      receivedTextString = new StringBuilder();
     }
 
     /// <summary>
@@ -93,7 +93,7 @@ namespace SerialMonitor
         // NotImplementedException when it is set.
 
         ComActive = true;
-        recievedTextString.Clear();
+        receivedTextString.Clear();
         // The menu request goes out right after a successful open, and if it throws, the catch
         // below reports an open error.
         SendMenuRequest();
@@ -129,7 +129,7 @@ namespace SerialMonitor
         myComPort.DataReceived -= new SerialDataReceivedEventHandler(DataReceivedHandler);
         myComPort.Close();
         ComActive = false;
-        recievedTextString.Clear();
+        receivedTextString.Clear();
         try
         {
           // Dispose errors are ignored, because the port already counts as inactive at this point.
@@ -159,17 +159,17 @@ namespace SerialMonitor
     public void SendCommand(string Command)
     {
       // Non-ASCII characters are sent as '?' by the ASCII encoding.
-      byte[] b1 = Encoding.ASCII.GetBytes(Command);
+      byte[] commandBytes = Encoding.ASCII.GetBytes(Command);
       // The extra last byte holds the checksum, so a 4-character command is sent as 5 bytes.
-      byte[] b2 = new byte[b1.Length + 1];
-      Array.Copy(b1, b2, b1.Length);
+      byte[] telegram = new byte[commandBytes.Length + 1];
+      Array.Copy(commandBytes, telegram, commandBytes.Length);
 
       try
       {
         // The checksum covers only the command bytes, not the trailing slot it is written into.
-        b2[b2.Length - 1] =
-          Shared.Helper.CRC8.GetChecksum(b2, (b2.Length - 1));
-        myComPort.Write(b2, 0, b2.Length);
+        telegram[telegram.Length - 1] =
+          Shared.Helper.CRC8.GetChecksum(telegram, (telegram.Length - 1));
+        myComPort.Write(telegram, 0, telegram.Length);
       }
       catch (Exception)
       {
@@ -214,15 +214,15 @@ namespace SerialMonitor
     /// </summary>
     public void SendMenuRequest()
     {
-      byte[] b1 = Encoding.ASCII.GetBytes("menu");
-      byte[] b2 = new byte[b1.Length + 1];
-      Array.Copy(b1, b2, b1.Length);
+      byte[] commandBytes = Encoding.ASCII.GetBytes("menu");
+      byte[] telegram = new byte[commandBytes.Length + 1];
+      Array.Copy(commandBytes, telegram, commandBytes.Length);
 
       try
       {
-        b2[b2.Length - 1] =
-          Shared.Helper.CRC8.GetChecksum(b2, ("menu".Length));
-        myComPort.Write(b2, 0, b2.Length);
+        telegram[telegram.Length - 1] =
+          Shared.Helper.CRC8.GetChecksum(telegram, ("menu".Length));
+        myComPort.Write(telegram, 0, telegram.Length);
       }
       catch (Exception)
       {
@@ -241,24 +241,24 @@ namespace SerialMonitor
       SerialPort com = (SerialPort)sender;
       // The collected text is shared with the timer thread that hands it over, so both take its
       // lock: text that arrives while a block is handed over waits and goes into the next one.
-      lock (recievedTextString)
+      lock (receivedTextString)
       {
         // Each chunk of data stops the pause timer, and it is restarted after the append, so the
-        // text is handed over only after TimeOutRecievedText milliseconds with no new data (250
+        // text is handed over only after TimeOutReceivedText milliseconds with no new data (250
         // ms by default).
-        recievedEndTimer.Interval = TimeOutRecievedText;
-        recievedEndTimer.Enabled = false;
+        receivedEndTimer.Interval = TimeOutReceivedText;
+        receivedEndTimer.Enabled = false;
         try
         {
-          recievedText = com.ReadExisting();
+          receivedText = com.ReadExisting();
           // The clear-screen flag stays set for the whole collected block and is reset only
           // after that block has been handed to the caller.
-          if (recievedText.Contains("\0"))
+          if (receivedText.Contains("\0"))
           {
             sendWithClearScreen = true;
           }
 
-          recievedTextString.Append(recievedText.Replace("\0", ""));
+          receivedTextString.Append(receivedText.Replace("\0", ""));
         }
         catch (System.IO.IOException)
         {
@@ -267,21 +267,21 @@ namespace SerialMonitor
           return;
         }
 
-        recievedEndTimer.Interval = TimeOutRecievedText;
-        recievedEndTimer.Enabled = true;
+        receivedEndTimer.Interval = TimeOutReceivedText;
+        receivedEndTimer.Enabled = true;
       }
     }
 
-    private void RecievedEnd_Elapsed(object sender, ElapsedEventArgs e)
+    private void ReceivedEnd_Elapsed(object sender, ElapsedEventArgs e)
     {
       // This runs on a timer thread, so the callback is invoked off the thread that opened the
       // port.
-      lock (recievedTextString)
+      lock (receivedTextString)
       {
-        recievedString(recievedTextString.ToString(), sendWithClearScreen);
-        recievedTextString.Clear();
-        recievedEndTimer.Interval = TimeOutRecievedText;
-        recievedEndTimer.Enabled = false;
+        receivedString(receivedTextString.ToString(), sendWithClearScreen);
+        receivedTextString.Clear();
+        receivedEndTimer.Interval = TimeOutReceivedText;
+        receivedEndTimer.Enabled = false;
         sendWithClearScreen = false;
       }
     }

@@ -111,7 +111,7 @@ Partial Public Class MainWindow
 
         ' SerialMonitor must exist before it is assigned to sendSerialData.ISerialSend below.
         SerialMonitor = New Global.SerialMonitor.SerialMonitorCom(myErrorAction, RecievedString)
-        SerialMonitor.TimeOutRecievedText = 250
+        SerialMonitor.TimeOutReceivedText = 250
         SerialComSettings = New ComSettings()
 
         serialDataAccess = New DataAccess(myErrorAction)
