@@ -62,11 +62,9 @@ namespace MotorController
 													// Column 3 is the index, 4 the separator code, 5 the
 													// value, 6 the end-char code and 7 the wait time in
 													// milliseconds.
-													var indexObj = row.ItemArray[3];
-													var tostring = indexObj.GetType().ToString();
 													// Rows with an empty index cell are skipped instead
 													// of failing.
-													if (tostring == "System.DBNull")
+													if (row.ItemArray[3] is DBNull)
 													{
 														continue;
 													}
@@ -105,8 +103,7 @@ namespace MotorController
 											{
 												// One bad row abandons the whole file, although
 												// sheets read before it stay in ParameterDict.
-												string message = string.Format("Error while reading the parameter file: {0}", filepath);
-												this.showError(message);
+												this.showError(string.Format("Error while reading the parameter file: {0}", filepath));
 												return;
 											}
 										}
@@ -121,28 +118,24 @@ namespace MotorController
 							}
 							else
 							{
-								string message = string.Format("Error while reading the parameter file: {0}", filepath);
-								this.showError(message);
+								this.showError(string.Format("Error while reading the parameter file: {0}", filepath));
 								return;
 							}
 						}
 					}
 					if (ParameterDict.Count == 0)
 					{
-						string message = string.Format("No readable parameter in file: {0}", filepath);
-						this.showError(message);
+						this.showError(string.Format("No readable parameter in file: {0}", filepath));
 					}
 				}
 				catch (Exception)
 				{
-					string message = string.Format("Error while reading the parameter file: {0}", filepath);
-					this.showError(message);
+					this.showError(string.Format("Error while reading the parameter file: {0}", filepath));
 				}
 			}
 			else
 			{
-				string message = string.Format("Error while reading the parameter file: {0}", filepath);
-				this.showError(message);
+				this.showError(string.Format("Error while reading the parameter file: {0}", filepath));
 			}
 		}
 
@@ -155,8 +148,8 @@ namespace MotorController
 
 			char[] split = new char[] { '\r', '\n' };
 			// Blank lines vanish, so every written line ends in ";".
-			var strLineIn = text.Split(split, StringSplitOptions.RemoveEmptyEntries);
-			foreach (string lineIn in strLineIn)
+			var linesIn = text.Split(split, StringSplitOptions.RemoveEmptyEntries);
+			foreach (string lineIn in linesIn)
 			{
 				sb.Append(lineIn);
 				sb.AppendLine(";");
@@ -171,8 +164,7 @@ namespace MotorController
 			}
 			catch (Exception)
 			{
-				string message = string.Format("Error while writing the file: {0}", filepath);
-				this.showError(message);
+				this.showError(string.Format("Error while writing the file: {0}", filepath));
 			}
 		}
 	}

@@ -1,8 +1,6 @@
 using System;
-using System.IO.Ports;
 using Shared.Model;
 using System.Diagnostics;
-using System.Linq;
 using System.Threading;
 using Shared;
 
@@ -18,7 +16,7 @@ namespace MotorController
 		public bool SendInProgress { get; set; }
 		public bool Abort { get; set; }
 
-		IProgress<int> myprogress = new Progress<int>();
+		IProgress<int> myprogress;
 		public SendParameterSet(Progress<int> myProgress)
 		{
 			this.myprogress = myProgress;
@@ -31,16 +29,16 @@ namespace MotorController
 				if (parameterSet != null && parameterSet.ParameterList.Count != 0)
 				{
 					// Share of progress per parameter; with 4 parameters each step is 25.
-					double progress = 100d / parameterSet.ParameterList.Count;
+					double progressPerParameter = 100d / parameterSet.ParameterList.Count;
 					this.SendInProgress = true;
 					this.myprogress.Report(0);
 					for (int i = 0; i < parameterSet.ParameterList.Count; i++)
 					{
 						ParameterItem parameter = parameterSet.ParameterList[i];
-						var com = string.Format("{0}{1}{2}{3}", parameter.Index,parameter.Separator  , parameter.Value, parameter.EndChar);
-						Debug.WriteLine("Command: " + com);
-						this.ISerialSend.SendCommand(com);
-						this.myprogress.Report((int)(i * progress));
+						var command = string.Format("{0}{1}{2}{3}", parameter.Index, parameter.Separator, parameter.Value, parameter.EndChar);
+						Debug.WriteLine("Command: " + command);
+						this.ISerialSend.SendCommand(command);
+						this.myprogress.Report((int)(i * progressPerParameter));
 
 						// Blocks for each parameter's wait time, so this must not run on the UI
 						// thread.
