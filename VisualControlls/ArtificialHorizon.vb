@@ -119,14 +119,14 @@ Public Class ArtificialHorizon
         Dim ErdPfad As New GraphicsPath
         Dim HimmelsPfad As GraphicsPath = New GraphicsPath
 
-        Dim TanWinkel As Single
+        Dim Winkelanteil As Single
         Dim ArcWinkel As Single
 
         ' 0.011111111 is 1/90, so an NB of -90..90 maps to -1..1.
-        TanWinkel = 0.011111111 * NB
+        Winkelanteil = 0.011111111 * NB
         ' The height terms cancel, leaving Asin(NB / 90) in degrees; an NB of 45 gives 30.
         ' ZeichenbereichAH is set only by the Resize and Layout handlers.
-        ArcWinkel = (Math.Asin(TanWinkel * ZeichenbereichAH.Height / 2 / (ZeichenbereichAH.Height / 2))) * 180 / Math.PI
+        ArcWinkel = (Math.Asin(Winkelanteil * ZeichenbereichAH.Height / 2 / (ZeichenbereichAH.Height / 2))) * 180 / Math.PI
 
 
         ErdPfad.StartFigure()
@@ -174,7 +174,7 @@ Public Class ArtificialHorizon
         Call DrawCurrentAngle(g)
 
         Dim GradZiffer As SizeF
-        GradZiffer = g.MeasureString("[°]".ToString, TextFont, Me.Size)
+        GradZiffer = g.MeasureString("[°]", TextFont, Me.Size)
         g.DrawString("[°]", TextFont, ErdPinsel, 0, Me.Width - GradZiffer.Width - 1)
 
         ErdPinsel.Dispose()
@@ -264,7 +264,7 @@ Public Class ArtificialHorizon
 
     Private Sub DrawScale(ByVal g As Graphics, ByVal ScaleStep As Single, ByVal DrawPen As Pen)
         Dim BezugKurzX, BezugLangX, BezugRechtsX As Single
-        Dim ToggleSize As Single
+        Dim Winkelanteil As Single
         Dim DegreeYm, PosTextY1, PosTextY2, PosTextY3 As Single
         Dim TextFont As Font
         Dim Schriftgroesse As Single
@@ -284,14 +284,14 @@ Public Class ArtificialHorizon
         ' Fixed pitch ladder at 15, 30, 45, 60 and 75. Lines span 45 % to 55 % of the width, and
         ' labels start at 57 %.
         For DegreeValue = (ScaleStep) To 80 Step ScaleStep
-            ToggleSize = 0.011111111 * DegreeValue
+            Winkelanteil = 0.011111111 * DegreeValue
             ' The offset from centre is half the inner height times DegreeValue / 90. With an
             ' inner height of 182, a value of 45 gives 45.5 px above and below.
-            DegreeYm = (Me.ZeichenbereichAH.Height / 2) - ((Me.ZeichenbereichAH.Height / 2) * ToggleSize) + Rahmenbreite
-            PosTextY1 = (Me.ZeichenbereichAH.Height / 2) + ((Me.ZeichenbereichAH.Height / 2) * ToggleSize) + Rahmenbreite
+            DegreeYm = (Me.ZeichenbereichAH.Height / 2) - ((Me.ZeichenbereichAH.Height / 2) * Winkelanteil) + Rahmenbreite
+            PosTextY1 = (Me.ZeichenbereichAH.Height / 2) + ((Me.ZeichenbereichAH.Height / 2) * Winkelanteil) + Rahmenbreite
             ' Moved up half a line height so each label is centred on its line.
-            PosTextY2 = (Me.ZeichenbereichAH.Height / 2) - ((Me.ZeichenbereichAH.Height / 2) * ToggleSize) + Rahmenbreite - TextOffY
-            PosTextY3 = (Me.ZeichenbereichAH.Height / 2) + ((Me.ZeichenbereichAH.Height / 2) * ToggleSize) + Rahmenbreite - TextOffY
+            PosTextY2 = (Me.ZeichenbereichAH.Height / 2) - ((Me.ZeichenbereichAH.Height / 2) * Winkelanteil) + Rahmenbreite - TextOffY
+            PosTextY3 = (Me.ZeichenbereichAH.Height / 2) + ((Me.ZeichenbereichAH.Height / 2) * Winkelanteil) + Rahmenbreite - TextOffY
             '(-My True,-WL) Kurze Längenskala
             g.DrawLine(DrawPen, BezugKurzX, DegreeYm, BezugLangX, DegreeYm)
             '(-My True,+WL) Kurze Längenskala
@@ -308,8 +308,8 @@ Public Class ArtificialHorizon
         Dim WertTextSize, ZahlTextSize As SizeF
         ' Both boxes are sized for "-180.0", the longest text the clamped values give with format
         ' ###0.0, so the boxes keep their size as values change.
-        WertTextSize = g.MeasureString("-180.0".ToString, TextFont, Me.Size)
-        ZahlTextSize = g.MeasureString("-180.0".ToString, TextFont, Me.Size)
+        WertTextSize = g.MeasureString("-180.0", TextFont, Me.Size)
+        ZahlTextSize = g.MeasureString("-180.0", TextFont, Me.Size)
         Call DrawValueBox(g, TextFont, Me.iRollwinkel.ToString("###0.0"), 0, 0, WertTextSize)
         ' With the 3 px offset, the box's 2 px extra width and border end on the last pixel
         ' column.

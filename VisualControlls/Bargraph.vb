@@ -126,12 +126,12 @@ Public Class Bargraph
         ' values and rightwards for positive ones.
         If Me.iminValue < 0 AndAlso Me.imaxValue >= 0 Then
 
-            Dim HilfsPos = CDbl(Me.Width / 100)
+            Dim PixelProProzent = Me.Width / 100
             Dim Bezugsposition As Integer
             ' The zero position is the negative part's share of the width from the left: with Width
             ' 100, minValue -20 and maxValue 80 it is 100 / 100 * 20 = 20, so the reference sits at
             ' x = 20.
-            Bezugsposition = CInt(HilfsPos * Math.Round(100 / (Me.imaxValue - Me.iminValue) * -Me.iminValue))
+            Bezugsposition = CInt(PixelProProzent * Math.Round(100 / (Me.imaxValue - Me.iminValue) * -Me.iminValue))
             PosX = Bezugsposition
             ' Dividing by the limit of the same sign keeps the percentage positive. For -25 with
             ' minValue -50 it is 100 / -50 * -25 = 50. Zero takes the negative limit, which is
@@ -150,22 +150,22 @@ Public Class Bargraph
 
         If Me.iminValue < 0 AndAlso Me.imaxValue >= 0 Then
             If Me.iValue < 0 Then
-                Dim Bereichsvorzeichen As Single
+                Dim Bereichsanteil As Single
                 ' Share of the width taken by the negative part. With -50..50 it is 0.5, so 50 %
                 ' of a 100 px control gives a 25 px bar ending at the zero position.
-                Bereichsvorzeichen = Math.Abs(Me.iminValue) / (Math.Abs(Me.iminValue) + Math.Abs(Me.imaxValue))
-                Dim HilfsPos As Double = CDbl(Me.Width / 100)
+                Bereichsanteil = Math.Abs(Me.iminValue) / (Math.Abs(Me.iminValue) + Math.Abs(Me.imaxValue))
+                Dim PixelProProzent As Double = Me.Width / 100
 
-                g.FillRectangle(New SolidBrush(VordergrundFarbe), PosX - CInt(ValueToDisplay * HilfsPos * Bereichsvorzeichen), 0, CInt(ValueToDisplay * HilfsPos * Bereichsvorzeichen), Me.Height)
+                g.FillRectangle(New SolidBrush(VordergrundFarbe), PosX - CInt(ValueToDisplay * PixelProProzent * Bereichsanteil), 0, CInt(ValueToDisplay * PixelProProzent * Bereichsanteil), Me.Height)
             Else
-                Dim Bereichsvorzeichen As Single
-                Bereichsvorzeichen = Math.Abs(Me.imaxValue) / (Math.Abs(Me.iminValue) + Math.Abs(Me.imaxValue))
-                Dim HilfsPos As Double = Me.Width / 100
-                g.FillRectangle(New SolidBrush(HintergrundFarbe), PosX, 0, CInt(ValueToDisplay * HilfsPos * Bereichsvorzeichen), Me.Height)
+                Dim Bereichsanteil As Single
+                Bereichsanteil = Math.Abs(Me.imaxValue) / (Math.Abs(Me.iminValue) + Math.Abs(Me.imaxValue))
+                Dim PixelProProzent As Double = Me.Width / 100
+                g.FillRectangle(New SolidBrush(HintergrundFarbe), PosX, 0, CInt(ValueToDisplay * PixelProProzent * Bereichsanteil), Me.Height)
             End If
 
         Else
-            g.FillRectangle(New SolidBrush(HintergrundFarbe), 0, 0, CInt(ValueToDisplay * (CDbl(Me.Width / 100))), Me.Height)
+            g.FillRectangle(New SolidBrush(HintergrundFarbe), 0, 0, CInt(ValueToDisplay * (Me.Width / 100)), Me.Height)
 
         End If
         g.DrawRectangle(New Pen(AktiveFarbe), 0, 0, x, y)
