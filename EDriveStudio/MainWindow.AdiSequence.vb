@@ -311,7 +311,7 @@ Partial Public Class MainWindow
 
 #Disable Warning BC42105 ' Funktion gibt auf nicht alle Pfade einen Wert zurück
 #Disable Warning BC42105 ' Funktion gibt auf nicht alle Pfade einen Wert zurück
-    Private Sub DataGridView1_RowPostPaint(sender As Object, e As DataGridViewRowPostPaintEventArgs) Handles DgvAdi.RowPostPaint
+    Private Sub DgvAdi_RowPostPaint(sender As Object, e As DataGridViewRowPostPaintEventArgs) Handles DgvAdi.RowPostPaint
 #Enable Warning BC42105
 #Enable Warning BC42105
         Dim grid As DataGridView = DirectCast(sender, DataGridView)
@@ -330,7 +330,7 @@ Partial Public Class MainWindow
     End Sub
 
 
-    Private Sub Adis()
+    Private Sub AdiStopSequence()
         StopAdiSequence()
     End Sub
     Private Sub AdiDvgScrollDelegate(Index As Integer)
@@ -403,7 +403,7 @@ Partial Public Class MainWindow
                 TimerRemainingAdiTime.Enabled = False
                 ' The stop goes through Invoke so that StopAdiSequence runs on the thread that
                 ' owns the form's controls.
-                Dim AdiStopSub As New AdiStop(AddressOf Adis)
+                Dim AdiStopSub As New AdiStop(AddressOf AdiStopSequence)
                 Invoke(AdiStopSub)
             ElseIf adiSequenceMode = AdiSequenceMode.CycleMode Then
                 currentAdiSequenceCycle += 1
@@ -416,7 +416,7 @@ Partial Public Class MainWindow
                     AdiSequenceActive = False
                     AdiStopWatch.Reset()
                     TimerRemainingAdiTime.Enabled = False
-                    Dim AdiStopSub As New AdiStop(AddressOf Adis)
+                    Dim AdiStopSub As New AdiStop(AddressOf AdiStopSequence)
                     Invoke(AdiStopSub)
                 Else
                     DgvAdi.Rows(AdiSequenceIndex - 1).Selected = False

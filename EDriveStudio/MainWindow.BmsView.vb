@@ -155,7 +155,7 @@ Partial Public Class MainWindow
   ''' <summary>
   ''' Parse Commandline args for Debug and developer Mode
   ''' </summary>
-  Private Sub GetComandLineArgs()
+  Private Sub GetCommandLineArgs()
     Dim arg As String
     Dim argIndex As Integer
     Dim arguments() As String
@@ -571,7 +571,7 @@ Partial Public Class MainWindow
     End If
   End Sub
 
-  Private Sub rv() Handles BCom.ResetView
+  Private Sub BCom_ResetView() Handles BCom.ResetView
     Dim MyDelegate As New BResetView(AddressOf ResetBmsView)
     ' Nothing is invoked once AppCloseRequestBCom is True, so no reset is marshalled to a form
     ' that is closing.

@@ -578,7 +578,7 @@ Partial Class MainWindow
         'pbComWD
         '
         resources.ApplyResources(Me.pbComWD, "pbComWD")
-        Me.pbComWD.MarqueeAnimationSpeed = TimeOutRecievedTextMenu
+        Me.pbComWD.MarqueeAnimationSpeed = TimeOutReceivedTextMenu
         Me.pbComWD.Name = "pbComWD"
         Me.pbComWD.Step = 1
         Me.pbComWD.Style = System.Windows.Forms.ProgressBarStyle.Continuous

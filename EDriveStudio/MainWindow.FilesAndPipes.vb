@@ -153,7 +153,7 @@ Partial Public Class MainWindow
     End Sub
 
     'BCom ComClosed Event Handler
-    Private Sub AP() Handles BCom.ComClosed
+    Private Sub BCom_ComClosed() Handles BCom.ComClosed
 
         ' Invoke runs the callback on the UI thread and blocks the raising thread until it
         ' returns, so Close and the form state are touched only from the UI thread.

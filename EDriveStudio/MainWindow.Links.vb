@@ -387,7 +387,7 @@ Partial Public Class MainWindow
         AdiCom2.CloseComPort()
     End Sub
 
-    Private Sub APP() Handles AdiCom.ComClosed
+    Private Sub AdiCom_ComClosed() Handles AdiCom.ComClosed
         Dim d As AComClosed = New AComClosed(AddressOf AppCloseAdiCom)
         ' The port can report closed while the form is already going away. Any exception from
         ' Invoke is dropped so the handler simply ends.
@@ -397,7 +397,7 @@ Partial Public Class MainWindow
         End Try
     End Sub
 
-    Private Sub APP2() Handles AdiCom2.ComClosed
+    Private Sub AdiCom2_ComClosed() Handles AdiCom2.ComClosed
         Dim d As AComClosed2 = New AComClosed2(AddressOf AppCloseAdiCom)
         Try
             Me.Invoke(d)
@@ -416,7 +416,7 @@ Partial Public Class MainWindow
         AdiComDisconnectRequest = False
     End Sub
 
-    Private Sub rva() Handles AdiCom.ResetView
+    Private Sub AdiCom_ResetView() Handles AdiCom.ResetView
         Dim d As AdiResetView = New AdiResetView(AddressOf ResetAdiView)
         ' While an application close is pending, the view is left untouched.
         If AppCloseRequestAdiCom = False Then

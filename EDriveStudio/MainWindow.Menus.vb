@@ -93,7 +93,7 @@ Partial Public Class MainWindow
         AdiCom2 = New ADI_Com
         AdiCom2.LanguageUS = LanguageUS
 
-        RecievedString = Sub(s As String, b As Boolean) DisplayRecievedString(s, b)
+        ReceivedString = Sub(s As String, b As Boolean) DisplayReceivedString(s, b)
 
         myErrorAction = Sub(s As String)
                             SerialComActive = SerialMonitor.ComActive
@@ -110,8 +110,8 @@ Partial Public Class MainWindow
         progress = New Progress(Of Integer)(Sub(p As Integer) pbSerialSend.Value = p)
 
         ' SerialMonitor must exist before it is assigned to sendSerialData.ISerialSend below.
-        SerialMonitor = New Global.SerialMonitor.SerialMonitorCom(myErrorAction, RecievedString)
-        SerialMonitor.TimeOutReceivedText = 250
+        SerialMonitor = New Global.SerialMonitor.SerialMonitorCom(myErrorAction, ReceivedString)
+        SerialMonitor.TimeOutReceivedText = TimeOutReceivedTextMenu
         SerialComSettings = New ComSettings()
 
         serialDataAccess = New DataAccess(myErrorAction)

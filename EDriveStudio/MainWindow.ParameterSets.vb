@@ -44,7 +44,7 @@ Partial Public Class MainWindow
             serialSendInProgress = True
             ' The received-text timeout is shorter while sending. It goes back to 250 once
             ' SendData returns, whether the send finished or was aborted.
-            SerialMonitor.TimeOutReceivedText = 70
+            SerialMonitor.TimeOutReceivedText = TimeOutReceivedTextSendPara
             pbSerialSend.Value = 0
             pbSerialSend.Visible = True
             btnExecute.Text = "Abort"
@@ -56,7 +56,7 @@ Partial Public Class MainWindow
             pbSerialSend.Visible = False
             btnExecute.Text = "Execute"
             serialSendInProgress = False
-            SerialMonitor.TimeOutReceivedText = 250
+            SerialMonitor.TimeOutReceivedText = TimeOutReceivedTextMenu
 
         Else
             ' The flag stays set until the send has returned, so no second send starts meanwhile.

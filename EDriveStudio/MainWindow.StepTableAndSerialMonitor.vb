@@ -570,8 +570,8 @@ Partial Public Class MainWindow
     ''' strictly more than RecordingInterval ms have passed, and then restart timing. With an
     ''' interval of 100, calls at 0, 60 and 120 ms return True, False and True.
     ''' </summary>
-    Private Function CheckRecordingInterval(ByVal firstCylce As Boolean) As Boolean
-        If firstCylce Then
+    Private Function CheckRecordingInterval(ByVal firstCycle As Boolean) As Boolean
+        If firstCycle Then
             LastRecording = Date.Now
             Return True
         Else
@@ -629,7 +629,7 @@ Partial Public Class MainWindow
         tbSerialOutput.AppendText(text)
     End Sub
 
-    Public Sub DisplayRecievedString(s As String, b As Boolean)
+    Public Sub DisplayReceivedString(s As String, b As Boolean)
         Try
             ' Empty messages are ignored. Invoke runs the update on the thread that owns the
             ' textbox and blocks the caller until it finishes.

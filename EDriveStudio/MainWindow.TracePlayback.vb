@@ -61,7 +61,7 @@ Partial Public Class MainWindow
 
     End Sub
 
-    Private Sub NumericUpDown1_ValueChanged(sender As Object, e As EventArgs) Handles nudTraceView.ValueChanged
+    Private Sub nudTraceView_ValueChanged(sender As Object, e As EventArgs) Handles nudTraceView.ValueChanged
         ' The replay speed is the timer interval in milliseconds per sample, taken straight from
         ' the numeric box.
         TimerViewTrace.Interval = nudTraceView.Value
@@ -294,7 +294,7 @@ Partial Public Class MainWindow
     Private Sub MainWindow_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Read in commandline arguments
-        GetComandLineArgs()
+        GetCommandLineArgs()
 
         ' Load License
         Lic.LoadLicFile()

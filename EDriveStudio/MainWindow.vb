@@ -123,7 +123,7 @@ Partial Public Class MainWindow
 	Private SerialMonitor As SerialMonitor.SerialMonitorCom
 	Private SerialComSettings As ComSettings
 	Private SerialComActive As Boolean
-	Private RecievedString As Action(Of String, Boolean)
+	Private ReceivedString As Action(Of String, Boolean)
 	Private myErrorAction As Action(Of String)
 	Private serialDataAccess As DataAccess
 	Private sendSerialData As SendParameterSet
@@ -139,8 +139,8 @@ Partial Public Class MainWindow
 	''' The menu timeout (250) is longer than the parameter-send timeout (70). Both are in the same
 	''' unit.
 	''' </summary>
-	Private Const TimeOutRecievedTextMenu As Integer = 250
-	Private Const TimeOutRecievedTextSendPara As Integer = 70
+	Private Const TimeOutReceivedTextMenu As Integer = 250
+	Private Const TimeOutReceivedTextSendPara As Integer = 70
 
 	'Recording Interval when log active
 	Private RecordingInterval As Integer

@@ -2,7 +2,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Polls modules in turn by address over one serial port on a timer, checks replies by length and
-''' CRC8, and keeps per-address counters in ZCom. It raises DataRecieved, CounterChanged and
+''' CRC8, and keeps per-address counters in ZCom. It raises DataReceived, CounterChanged and
 ''' ComPortFault.
 ''' </summary>
 Public Class VCV_Com
@@ -472,7 +472,7 @@ Public Class VCV_Com
                     For iReadByte = 1 To (OpenRequest - (AnzahlbytesimBuffer / iPaketlaenge))
                         OpenRequest -= 1
                         If iTransmitComData Then
-                            RaiseEvent DataRecieved(Me, LastDataBytes)
+                            RaiseEvent DataReceived(Me, LastDataBytes)
                         End If
                     Next
                 End If
@@ -494,7 +494,7 @@ Public Class VCV_Com
                             ' iErempfangen is the same array for every packet of this call and is
                             ' overwritten by the next one, so a handler that keeps the data needs
                             ' its own copy. LastDataBytes is likewise passed without copying.
-                            RaiseEvent DataRecieved(Me, iErempfangen)
+                            RaiseEvent DataReceived(Me, iErempfangen)
                         End If
                         If iAdressListe.Count = 1 Then
                             Array.Copy(iErempfangen, LastDataBytes, iPaketlaenge)
@@ -515,7 +515,7 @@ Public Class VCV_Com
             If iAdressListe.Count = 1 AndAlso OpenRequest >= 3 Then
                 OpenRequest -= 1
                 If iTransmitComData Then
-                    RaiseEvent DataRecieved(Me, LastDataBytes)
+                    RaiseEvent DataReceived(Me, LastDataBytes)
                 End If
 
             End If
@@ -682,7 +682,7 @@ Public Class VCV_Com
 
     Public Event ComPortFault(ByVal sender As Object)
     Public Event CounterChanged(ByVal sender As Object, ByVal Zaehler As Dictionary(Of Byte, ComCounter))
-    Public Event DataRecieved(ByVal sender As Object, ByVal Data As Byte())
+    Public Event DataReceived(ByVal sender As Object, ByVal Data As Byte())
 
     Private iViewCounter As Boolean
     Private Sub ChangeCouner()
