@@ -307,58 +307,58 @@ Public Class ADI_Com
     ''' stored.
     ''' </summary>
     Private Sub CheckData(ByVal ReadByte() As Byte)
-        Dim MyBms As New AdiData()
-        MyBms.Timestamp = Now
-        MyBms.P01_SourceAdress = ReadByte(0)
-        MyBms.P02_TargetAdress = ReadByte(1)
-        MyBms.P03_TelegramLength = ReadByte(2)
-        MyBms.P04_TelegramId = ReadByte(3)
-        MyBms.P05_Reserved = ReadByte(4)
+        Dim MyAdiData As New AdiData()
+        MyAdiData.Timestamp = Now
+        MyAdiData.P01_SourceAdress = ReadByte(0)
+        MyAdiData.P02_TargetAdress = ReadByte(1)
+        MyAdiData.P03_TelegramLength = ReadByte(2)
+        MyAdiData.P04_TelegramId = ReadByte(3)
+        MyAdiData.P05_Reserved = ReadByte(4)
         ' Raw values from 1200 to 1700 are clamped and mapped onto 0 to 1000. For example, 1450
         ' gives (1450 - 1200) * 2 = 500, 1100 gives 0 and 1800 gives 1000.
-        MyBms.P06_PwmValue = CUShort(Scale(BitConverter.ToUInt16(ReadByte, 5), 1200, 1700, 0, 1000))
+        MyAdiData.P06_PwmValue = CUShort(Scale(BitConverter.ToUInt16(ReadByte, 5), 1200, 1700, 0, 1000))
         ' Raw 4820 gives 48.2.
-        MyBms.P07_McLinkVoltage = BitConverter.ToUInt16(ReadByte, 7) / 100
+        MyAdiData.P07_McLinkVoltage = BitConverter.ToUInt16(ReadByte, 7) / 100
         ' A raw value of 512 means zero current. Raw 612 gives 100 * 0.7815 = 78.15, and raw 412
         ' gives -78.15.
-        MyBms.P08_BatteryCurrent = (BitConverter.ToInt16(ReadByte, 9) - 512) * 0.7815
-        MyBms.P09_MotorRpm = BitConverter.ToUInt16(ReadByte, 11)
-        MyBms.P10_TempBattery = ReadByte(13)
-        MyBms.P11_TempMotor = ReadByte(14)
-        MyBms.P12_TempController = ReadByte(15)
-        MyBms.P13_BmsStatusword = BitConverter.ToUInt16(ReadByte, 16)
-        MyBms.P14_MotorCurrent = BitConverter.ToInt16(ReadByte, 18)
-        MyBms.P15_BatteryCapacity = BitConverter.ToUInt16(ReadByte, 20) * 0.1
-        MyBms.P16_OperationTime = BitConverter.ToUInt16(ReadByte, 22)
-        MyBms.StatusWord = BitConverter.ToUInt16(ReadByte, 24)
-        MyBms.P19_ErrorByte = ReadByte(26)
-        MyBms.P20_Reserved = ReadByte(27)
-        MyBms.P21_Throttle = ReadByte(28)
-        MyBms.P22_TorqueSensor = BitConverter.ToUInt16(ReadByte, 29)
-        MyBms.ErrorwordMC300 = BitConverter.ToUInt32(ReadByte, 31)
-        MyBms.ErrorwordBms01 = BitConverter.ToUInt32(ReadByte, 35)
-        MyBms.ErrorwordBms02 = BitConverter.ToUInt32(ReadByte, 39)
-        MyBms.ErrorwordBms03 = BitConverter.ToUInt32(ReadByte, 43)
-        MyBms.ErrorwordBms04 = BitConverter.ToUInt32(ReadByte, 47)
-        MyBms.ErrorwordBms05 = BitConverter.ToUInt32(ReadByte, 51)
-        MyBms.ErrorwordBms06 = BitConverter.ToUInt32(ReadByte, 55)
-        MyBms.ErrorwordBms07 = BitConverter.ToUInt32(ReadByte, 59)
-        MyBms.ErrorwordBms08 = BitConverter.ToUInt32(ReadByte, 63) 'UInt32
-        MyBms.WarnwordMC300 = BitConverter.ToUInt32(ReadByte, 67)
-        MyBms.AdiTxCnt = BitConverter.ToUInt16(ReadByte, 71)
-        MyBms.AdiRxCnt = BitConverter.ToUInt16(ReadByte, 73)
-        MyBms.BmsTxCnt = BitConverter.ToUInt16(ReadByte, 75)
-        MyBms.BmsRxCnt = BitConverter.ToUInt16(ReadByte, 77)
-        MyBms.TempMotorCalc = ReadByte(79)
-        MyBms.Temp1Motor = ReadByte(80)
-        MyBms.Temp2Motor = ReadByte(81)
-        MyBms.TempSteller1 = ReadByte(82)
-        MyBms.TempSteller2 = ReadByte(83)
-        MyBms.TeachReq = ReadByte(84)
-        MyBms.FrgDelay = ReadByte(85)
+        MyAdiData.P08_BatteryCurrent = (BitConverter.ToInt16(ReadByte, 9) - 512) * 0.7815
+        MyAdiData.P09_MotorRpm = BitConverter.ToUInt16(ReadByte, 11)
+        MyAdiData.P10_TempBattery = ReadByte(13)
+        MyAdiData.P11_TempMotor = ReadByte(14)
+        MyAdiData.P12_TempController = ReadByte(15)
+        MyAdiData.P13_BmsStatusword = BitConverter.ToUInt16(ReadByte, 16)
+        MyAdiData.P14_MotorCurrent = BitConverter.ToInt16(ReadByte, 18)
+        MyAdiData.P15_BatteryCapacity = BitConverter.ToUInt16(ReadByte, 20) * 0.1
+        MyAdiData.P16_OperationTime = BitConverter.ToUInt16(ReadByte, 22)
+        MyAdiData.StatusWord = BitConverter.ToUInt16(ReadByte, 24)
+        MyAdiData.P19_ErrorByte = ReadByte(26)
+        MyAdiData.P20_Reserved = ReadByte(27)
+        MyAdiData.P21_Throttle = ReadByte(28)
+        MyAdiData.P22_TorqueSensor = BitConverter.ToUInt16(ReadByte, 29)
+        MyAdiData.ErrorwordMC300 = BitConverter.ToUInt32(ReadByte, 31)
+        MyAdiData.ErrorwordBms01 = BitConverter.ToUInt32(ReadByte, 35)
+        MyAdiData.ErrorwordBms02 = BitConverter.ToUInt32(ReadByte, 39)
+        MyAdiData.ErrorwordBms03 = BitConverter.ToUInt32(ReadByte, 43)
+        MyAdiData.ErrorwordBms04 = BitConverter.ToUInt32(ReadByte, 47)
+        MyAdiData.ErrorwordBms05 = BitConverter.ToUInt32(ReadByte, 51)
+        MyAdiData.ErrorwordBms06 = BitConverter.ToUInt32(ReadByte, 55)
+        MyAdiData.ErrorwordBms07 = BitConverter.ToUInt32(ReadByte, 59)
+        MyAdiData.ErrorwordBms08 = BitConverter.ToUInt32(ReadByte, 63) 'UInt32
+        MyAdiData.WarnwordMC300 = BitConverter.ToUInt32(ReadByte, 67)
+        MyAdiData.AdiTxCnt = BitConverter.ToUInt16(ReadByte, 71)
+        MyAdiData.AdiRxCnt = BitConverter.ToUInt16(ReadByte, 73)
+        MyAdiData.BmsTxCnt = BitConverter.ToUInt16(ReadByte, 75)
+        MyAdiData.BmsRxCnt = BitConverter.ToUInt16(ReadByte, 77)
+        MyAdiData.TempMotorCalc = ReadByte(79)
+        MyAdiData.Temp1Motor = ReadByte(80)
+        MyAdiData.Temp2Motor = ReadByte(81)
+        MyAdiData.TempSteller1 = ReadByte(82)
+        MyAdiData.TempSteller2 = ReadByte(83)
+        MyAdiData.TeachReq = ReadByte(84)
+        MyAdiData.FrgDelay = ReadByte(85)
         ' A new AdiData is built for each telegram and swapped in whole, so a reader holding the
         ' previous RequestData keeps an unchanged set of values.
-        iRequestData = MyBms
+        iRequestData = MyAdiData
         RaiseEvent ViewDataChanged()
     End Sub
 

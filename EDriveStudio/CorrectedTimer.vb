@@ -72,22 +72,22 @@ Public Class CorrectedTimer
     Private Sub iTick()
         Dim ts As TimeSpan = sw.Elapsed
         Dim t1 As Double
-        Dim dd1 As Double
+        Dim remainder As Double
         Dim newTick As Integer
 
         Counter += 1
-        ' With Interval 100 and 230 ms elapsed, t1 is 200 and dd1 is 30.
+        ' With Interval 100 and 230 ms elapsed, t1 is 200 and remainder is 30.
         t1 = (Math.Truncate(ts.TotalSeconds * 1000 / Interval) * Interval)
-        dd1 = (Math.Truncate(ts.TotalSeconds * 1000) Mod Interval)
+        remainder = (Math.Truncate(ts.TotalSeconds * 1000) Mod Interval)
 
         ' On schedule (second tick, t1 = 200), the next wait is 100 - 30 = 70 ms, landing at 300.
         ' If the counts differ, for example 330 ms on the second tick, a full extra Interval is
         ' added: 100 + 70 = 170 ms, and Counter moves on to the tick at 500, so later ticks are
         ' on schedule again.
         If Counter * Interval = t1 Then
-            newTick = CInt(Interval - CInt(dd1))
+            newTick = CInt(Interval - CInt(remainder))
         Else
-            newTick = CInt(Interval + (Interval - CInt(dd1)))
+            newTick = CInt(Interval + (Interval - CInt(remainder)))
             Counter = CInt(t1 / Interval) + 1
         End If
 

@@ -133,8 +133,8 @@ Partial Public Class MainWindow
             Dim thread As New Threading.Thread(AddressOf CloseAdiCom)
             thread.Start()
             If DualChannel Then
-                Dim thread5 As New Threading.Thread(AddressOf CloseAdiCom2)
-                thread5.Start()
+                Dim thread2 As New Threading.Thread(AddressOf CloseAdiCom2)
+                thread2.Start()
             End If
         End If
 

@@ -305,11 +305,11 @@ Partial Public Class MainWindow
 
         Me.Invoke(d)
 
-        ' Channel 1 alone decides when a sample is due. It then sets RecodingAdi2Request so
+        ' Channel 1 alone decides when a sample is due. It then sets RecordingAdi2Request so
         ' channel 2 stores exactly one matching sample.
         If TraceActive AndAlso (CheckRecordingInterval(False) = True) Then
             TraceExists = True
-            RecodingAdi2Request = True
+            RecordingAdi2Request = True
             Dim CData As [Shared].Model.ControlData = New [Shared].Model.ControlData
             CData.McSetpoint = AdiCom.SpeedReference
             CData.McTorque = AdiCom.TorqueReference
@@ -347,9 +347,9 @@ Partial Public Class MainWindow
         ' Channel 2 records only after channel 1 has asked for it and clears the flag at once.
         ' This gives at most one channel-2 entry per channel-1 entry and no interval check of its
         ' own.
-        If TraceActive = True AndAlso RecodingAdi2Request = True Then
+        If TraceActive = True AndAlso RecordingAdi2Request = True Then
             TraceExists = True
-            RecodingAdi2Request = False
+            RecordingAdi2Request = False
             Dim CData As [Shared].Model.ControlData = New [Shared].Model.ControlData
             CData.McSetpoint = AdiCom2.SpeedReference
             CData.McTorque = AdiCom2.TorqueReference

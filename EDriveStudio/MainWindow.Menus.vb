@@ -48,8 +48,8 @@ Partial Public Class MainWindow
     Dim AdiNenndrehzahl As Double = 10
     Dim AdiExponent As Double = 0.5
     Dim AdiOffset As Double = 0
-    Dim TSF1 As New TimeSpanFrequency
-    Dim TSF2 As New TimeSpanFrequency
+    Dim TimeSpanFrequency1 As New TimeSpanFrequency
+    Dim TimeSpanFrequency2 As New TimeSpanFrequency
     Dim AdiDataList As New ArrayList
     Private WithEvents AdiSequenceTimer As New System.Timers.Timer
     Dim AdiStopWatch As New Stopwatch
@@ -486,7 +486,7 @@ Partial Public Class MainWindow
                 AdiTraceData = New AdiTrace.AdiTraceData(AddressOf ShowError)
                 TraceType = TraceTypes.ADI
             End If
-            RecodingAdi2Request = False
+            RecordingAdi2Request = False
         End If
 
         If BmsComActive Then

@@ -145,7 +145,7 @@ Partial Public Class MainWindow
 	'Recording Interval when log active
 	Private RecordingInterval As Integer
 	Private LastRecording As DateTime
-	Private RecodingAdi2Request As Boolean
+	Private RecordingAdi2Request As Boolean
 
 	'Construct moving average for calc
 	Private MeanCalcEff As MovingAverage
