@@ -1,8 +1,5 @@
 Imports System
 Imports System.Windows.Forms
-Imports ADITRACE_NET
-Imports VisualControls
-Imports SerialPortUtilLib
 Public Class FrmEditValue
 
     Public minValue As Double

@@ -8,7 +8,6 @@ Imports System.Threading
 Imports AdiTrace
 Imports [Shared]
 Imports System.Threading.Timer
-Imports [Shared].Telegrams
 Imports System.Threading.Tasks
 Imports System.Threading.Thread
 Imports System.Net.Sockets

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports BmsTrace
 Imports [Shared].Model
-Imports SerialMonitorCom
 Imports MotorController
 Imports System.Math
 Imports AdiTrace

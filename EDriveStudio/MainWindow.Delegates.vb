@@ -1,12 +1,9 @@
 Imports System.IO.Ports
 Imports System.Net.Mail
-Imports MotorController.Parameter
-Imports VisualControls
 Imports Portable.Licensing
 Imports Portable.Licensing.Validation
 Imports BmsTrace
 Imports [Shared]
-Imports ADIConnection
 Imports MotorController
 
 

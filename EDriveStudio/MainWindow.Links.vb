@@ -1,11 +1,5 @@
 Imports [Shared]
 Imports [Shared].Model
-Imports [Shared].Drive
-Imports [Shared].MpsCom
-Imports [Shared].Drive.MPS
-Imports MotorController.PI300
-Imports BmsTrace.Bms01
-Imports BmsTrace.Bms03
 Imports Portable.Licensing
 Imports VisualControlls
 

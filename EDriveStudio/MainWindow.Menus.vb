@@ -20,13 +20,11 @@ Imports BmsTrace
 
 Imports [Shared]
 Imports [Shared].Model
-Imports [Shared].Enumerations
 Imports [Shared].Helper
 
 Imports Portable.Licensing
 Imports MotorController
 Imports VisualControlls
-Imports SerialMonitorCom
 Imports System.IO.Pipes
 
 ''' <summary>

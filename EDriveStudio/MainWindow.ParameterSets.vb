@@ -4,7 +4,6 @@ Imports MotorController
 Imports System.Net.NetworkInformation
 Imports AdiTrace
 Imports System.IO.Ports
-Imports SerialMonitorCom
 Imports VisualControlls
 
 

@@ -7,10 +7,8 @@ Imports System.Windows.Forms
 
 Imports AdiTrace
 Imports [Shared]
-Imports SerialMonitorCom
 Imports MotorController
 Imports System.Math
-Imports [Shared].TraceInterface
 
 Partial Public Class MainWindow
     Inherits System.Windows.Forms.Form

@@ -5,7 +5,6 @@ Imports System.Threading
 Imports AdiTrace
 Imports BmsTrace
 Imports [Shared]
-Imports [Shared].Extensions
 Imports [Shared].Model
 Imports [Shared].Pipes
 Imports VisualControlls

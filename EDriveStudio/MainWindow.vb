@@ -6,7 +6,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Threading
-Imports Microsoft.Office.Interop
 Imports System.IO.Ports
 Imports BmsTrace
 Imports AdiTrace

@@ -1,6 +1,5 @@
 Imports System.CodeDom
 Imports System.IO
-Imports [Shared].Extensions
 Imports [Shared].Helper
 Imports [Shared].Pipes
 Imports [Shared].Model
