@@ -421,20 +421,20 @@ Public Class ADI_Com
 
 
     Private Function CRC8(ByVal Data() As Byte) As Byte
-        Dim Bit, Counter, Quersumme, Byte1 As Byte
+        Dim Bit, Counter, Quersumme, DataByte As Byte
         Dim Index As Short
         Const Polynom As Byte = 140
         Quersumme = 0
         ' CRC-Prüfung
         For Index = 0 To CShort(Data.GetUpperBound(0))
-            Byte1 = Data(Index)
+            DataByte = Data(Index)
             For Counter = 0 To 7
                 ' Bits are taken least significant first from a register that starts at 0. The
                 ' register shifts right and is XORed with &H8C when the shifted-out bit differs
                 ' from the data bit.
-                Bit = CByte(1 And (Byte1 Xor Quersumme))
-                Quersumme = CByte((Quersumme \ 2) And &HFF)
-                Byte1 = CByte((Byte1 \ 2) And &HFF)
+                Bit = CByte(1 And (DataByte Xor Quersumme))
+                Quersumme = CByte(Quersumme \ 2)
+                DataByte = CByte(DataByte \ 2)
                 If Bit <> 0 Then Quersumme = Quersumme Xor Polynom
             Next
         Next Index
@@ -442,7 +442,7 @@ Public Class ADI_Com
     End Function
 
     Private Function CRC8(ByVal Data() As Byte, ByVal ByteAnzahl As Short) As Byte
-        Dim C, Counter, Quersumme, Byte1 As Byte
+        Dim Bit, Counter, Quersumme, DataByte As Byte
         Dim Index As Short
         Dim LastByte As Short
         Const Polynom As Byte = 140 ' Konstante &H8C
@@ -451,12 +451,12 @@ Public Class ADI_Com
         ' CRC-Prüfung
         If ByteAnzahl <= LastByte Then
             For Index = 0 To CShort(ByteAnzahl - 1) ' von 0 bis letzte Byte
-                Byte1 = Data(Index)
+                DataByte = Data(Index)
                 For Counter = 0 To 7
-                    C = CByte(1 And (Byte1 Xor Quersumme))
-                    Quersumme = CByte((Quersumme \ 2) And &HFF)
-                    Byte1 = CByte((Byte1 \ 2) And &HFF)
-                    If C <> 0 Then Quersumme = Quersumme Xor Polynom
+                    Bit = CByte(1 And (DataByte Xor Quersumme))
+                    Quersumme = CByte(Quersumme \ 2)
+                    DataByte = CByte(DataByte \ 2)
+                    If Bit <> 0 Then Quersumme = Quersumme Xor Polynom
                 Next
             Next Index
             Return Quersumme
@@ -471,7 +471,7 @@ Public Class ADI_Com
     End Function
 
     Private Function CRC8(ByVal Data() As Byte, ByVal StartByte As Short, ByVal ByteAnzahl As Short) As Byte
-        Dim C, Counter, Quersumme, Byte1 As Byte
+        Dim Bit, Counter, Quersumme, DataByte As Byte
         Dim Index As Short
         Dim LastByte As Short
         Const Polynom As Byte = 140 ' Konstante &H8C
@@ -481,12 +481,12 @@ Public Class ADI_Com
         If (ByteAnzahl + StartByte) - 1 <= LastByte Then
             ' StartByte is 1-based: StartByte 1 with ByteAnzahl 31 covers indices 0 to 30.
             For Index = CShort(StartByte - 1) To StartByte - 1 + ByteAnzahl - 1
-                Byte1 = Data(Index)
+                DataByte = Data(Index)
                 For Counter = 0 To 7
-                    C = CByte(1 And (Byte1 Xor Quersumme))
-                    Quersumme = CByte((Quersumme \ 2) And &HFF)
-                    Byte1 = CByte((Byte1 \ 2) And &HFF)
-                    If C <> 0 Then Quersumme = Quersumme Xor Polynom
+                    Bit = CByte(1 And (DataByte Xor Quersumme))
+                    Quersumme = CByte(Quersumme \ 2)
+                    DataByte = CByte(DataByte \ 2)
+                    If Bit <> 0 Then Quersumme = Quersumme Xor Polynom
                 Next
             Next Index
             Return Quersumme

@@ -908,20 +908,20 @@ Public Class BMS_Com
     ''' </summary>
     Private Function CRC8(ByVal Data() As Byte) As Byte
         Dim Result As Byte
-        Dim MSBX As Byte
-        Dim MSBY As Byte
+        Dim Bit As Byte
+        Dim DataByte As Byte
         Dim Counter As Byte
         Dim WalkthroughData As Short
 
         Result = 0
         For WalkthroughData = 0 To Data.GetUpperBound(0)
-            MSBY = Data(WalkthroughData)
+            DataByte = Data(WalkthroughData)
             Counter = 0
             Do
-                MSBX = (MSBY Xor Result) And &H1
+                Bit = (DataByte Xor Result) And &H1
                 Result = Result \ 2
-                MSBY = MSBY \ 2
-                If (MSBX) Then
+                DataByte = DataByte \ 2
+                If (Bit) Then
                     Result = Result Xor &H8C
                 End If
                 Counter += 1
@@ -936,8 +936,8 @@ Public Class BMS_Com
     ''' </summary>
     Private Function CRC8(ByVal Data() As Byte, ByVal ByteAnzahl As Int16) As Byte
         Dim Result As Byte
-        Dim MSBX As Byte
-        Dim MSBY As Byte
+        Dim Bit As Byte
+        Dim DataByte As Byte
         Dim Counter As Byte
         Dim WalkthroughData As Int16
         Dim ArraySize As Int16
@@ -947,13 +947,13 @@ Public Class BMS_Com
         Result = 0
         If ByteAnzahl <= ArraySize Then
             For WalkthroughData = 0 To ByteAnzahl - 1
-                MSBY = Data(WalkthroughData)
+                DataByte = Data(WalkthroughData)
                 Counter = 0
                 Do
-                    MSBX = (MSBY Xor Result) And &H1
+                    Bit = (DataByte Xor Result) And &H1
                     Result = Result \ 2
-                    MSBY = MSBY \ 2
-                    If (MSBX) Then
+                    DataByte = DataByte \ 2
+                    If (Bit) Then
                         Result = Result Xor &H8C
                     End If
                     Counter += 1
@@ -977,8 +977,8 @@ Public Class BMS_Com
     ''' </summary>
     Private Function CRC8(ByVal Data() As Byte, ByVal StartByte As Int16, ByVal ByteAnzahl As Int16) As Byte
         Dim Result As Byte
-        Dim MSBX As Byte
-        Dim MSBY As Byte
+        Dim Bit As Byte
+        Dim DataByte As Byte
         Dim Counter As Byte
         Dim WalkthroughData As Int16
         Dim ArraySize As Int16
@@ -988,13 +988,13 @@ Public Class BMS_Com
         Result = 0
         If (StartByte + ByteAnzahl - 1) <= ArraySize Then
             For WalkthroughData = StartByte - 1 To StartByte - 1 + ByteAnzahl - 1
-                MSBY = Data(WalkthroughData)
+                DataByte = Data(WalkthroughData)
                 Counter = 0
                 Do
-                    MSBX = (MSBY Xor Result) And &H1
+                    Bit = (DataByte Xor Result) And &H1
                     Result = Result \ 2
-                    MSBY = MSBY \ 2
-                    If (MSBX) Then
+                    DataByte = DataByte \ 2
+                    If (Bit) Then
                         Result = Result Xor &H8C
                     End If
                     Counter += 1
