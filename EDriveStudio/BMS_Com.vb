@@ -283,9 +283,9 @@ Public Class BMS_Com
 
     End Sub
 
-    Public Sub SendRequest(ByVal Command As Command, ByVal ACT As Integer)
+    Public Sub SendRequest(ByVal Command As Command, ByVal Value As Integer)
         Dim CommandByte() As Byte
-        Dim BufStr As String
+        Dim Padding As String
         Dim i As Short
         Dim DataBytes() As Byte
 
@@ -293,34 +293,34 @@ Public Class BMS_Com
         ' SetEvents sends them once the reply is handled.
         If iBusy Then
             'Den Befehl auf den Stack legen
-            Dim SC As New StackCommand With {.Command = Command, .Value = ACT}
+            Dim SC As New StackCommand With {.Command = Command, .Value = Value}
             SyncLock RequestQueue
                 RequestQueue.Enqueue(SC)
             End SyncLock
-            Debug.WriteLine("Command Enqueue to Queue - Command: " & Command.ToString & vbTab & "Value: " & ACT)
+            Debug.WriteLine("Command Enqueue to Queue - Command: " & Command.ToString & vbTab & "Value: " & Value)
         Else
             ' CheckData reads the next reply according to this field, not the name the BMS echoes.
             RequestedCommand = Command
 
             'Zusammensetzen des Telegramms
             'das Command muss exakt 16 Byte lang sein (es wird ausgefüllt)
-            BufStr = " "
-            ' Pads the name to 16 characters. BufStr starts with one space and the loop adds 15
+            Padding = " "
+            ' Pads the name to 16 characters. Padding starts with one space and the loop adds 15
             ' minus the name length, e.g. "BMS_LOGIN" (9) gets 7. A 16-character name such as
             ' BMS_RD_DATA_FAST still gets one space; it lands in byte 16 and is overwritten by the
             ' value.
             For i = 0 To 16 - Command.ToString.Length - 2
-                BufStr = BufStr & " "
+                Padding = Padding & " "
             Next
 
-            DataBytes = BitConverter.GetBytes(ACT)
+            DataBytes = BitConverter.GetBytes(Value)
 
             If myComPort.IsOpen Then
 
                 Try
 
-                    CommandByte = System.Text.Encoding.GetEncoding(1252).GetBytes(Command.ToString & BufStr)
-                    ' Every request is 32 bytes: bytes 0–15 the padded name, 16–19 ACT in
+                    CommandByte = System.Text.Encoding.GetEncoding(1252).GetBytes(Command.ToString & Padding)
+                    ' Every request is 32 bytes: bytes 0–15 the padded name, 16–19 Value in
                     ' BitConverter byte order, 20–30 zero, 31 the CRC8 of bytes 0–30.
                     ReDim Preserve CommandByte(31)
                     CommandByte(16) = DataBytes(0)
@@ -331,7 +331,7 @@ Public Class BMS_Com
 
                     myComPort.Write(CommandByte, 0, 32)
 
-                    Debug.WriteLine(Now & vbTab & ">Command: " & Command.ToString & " " & "Value: " & ACT.ToString)
+                    Debug.WriteLine(Now & vbTab & ">Command: " & Command.ToString & " " & "Value: " & Value.ToString)
 
                     iBusy = True
 
