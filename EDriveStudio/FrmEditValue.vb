@@ -10,7 +10,7 @@ Public Class FrmEditValue
     ''' <summary>
     ''' Labels are filled on Load, so the limits and FormatString must be set before ShowDialog.
     ''' </summary>
-    Private Sub FrmEditRcmValue_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmEditValue_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LblMin.Text = minValue.ToString(FormatString)
         LblMax.Text = maxValue.ToString(FormatString)
     End Sub
